@@ -1,0 +1,428 @@
+Imports Phidgets
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+#Region "Déclaration des variables active Ph"
+
+    ''' <summary>
+    ''' With no initializer, this is Nothing rather than an empty string until it is first assigned.
+    ''' </summary>
+    Dim _pendingMessage As String
+
+#End Region
+
+#Region "Déclaration Board"
+
+    ''' <summary>
+    ''' This holds the designer-created components so Dispose can release them together.
+    ''' </summary>
+    Private _components As System.ComponentModel.IContainer
+    Friend WithEvents _sectionLabel3 As System.Windows.Forms.Label
+    Friend WithEvents _sectionLabel4 As System.Windows.Forms.Label
+    Friend WithEvents _sectionLabel5 As System.Windows.Forms.Label
+    Friend WithEvents _nameLabel As System.Windows.Forms.Label
+    Friend WithEvents _statusTextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput0Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput1Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput2Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput3Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput4Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput5Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput6Label As System.Windows.Forms.Label
+    Friend WithEvents _analogInput7Label As System.Windows.Forms.Label
+    Friend WithEvents _testButton5 As System.Windows.Forms.Button
+    Friend WithEvents _serialNumberLabel As System.Windows.Forms.Label
+    Friend WithEvents _dataset11 As Dataset1
+    Friend WithEvents _dataset1 As Dataset1
+    Friend WithEvents _dataView1 As System.Data.DataView
+    Friend WithEvents _logoButton As System.Windows.Forms.Button
+    Friend WithEvents _analogInput2TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput3TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput4TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput5TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput6TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput1TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput0TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _analogInput7TextLabel As System.Windows.Forms.Label
+    ''' <summary>
+    ''' Windows Forms timers tick on the UI thread, so tick handlers may update labels directly, but
+    ''' a slow handler stalls the whole screen.
+    ''' </summary>
+    Friend WithEvents _timer1 As System.Windows.Forms.Timer
+    Friend WithEvents _dataset31 As Dataset3
+    Friend WithEvents _label1 As System.Windows.Forms.Label
+    Friend WithEvents _cardConfigComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _dataView2 As System.Data.DataView
+    Friend WithEvents _label7 As System.Windows.Forms.Label
+    Friend WithEvents _configButton As System.Windows.Forms.Button
+    Friend WithEvents _analogInputsLabel As System.Windows.Forms.Label
+    Friend WithEvents _label8 As System.Windows.Forms.Label
+    Friend WithEvents _label6 As System.Windows.Forms.Label
+    Friend WithEvents _label9 As System.Windows.Forms.Label
+    Friend WithEvents _label10 As System.Windows.Forms.Label
+    Friend WithEvents _label11 As System.Windows.Forms.Label
+    Friend WithEvents _label12 As System.Windows.Forms.Label
+    Friend WithEvents _label13 As System.Windows.Forms.Label
+    Friend WithEvents _label14 As System.Windows.Forms.Label
+    Friend WithEvents _newConfigurationButton As System.Windows.Forms.Button
+    Friend WithEvents _checkBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox5 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox6 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox7 As System.Windows.Forms.CheckBox
+    Friend WithEvents _checkBox8 As System.Windows.Forms.CheckBox
+    Friend WithEvents _label15 As System.Windows.Forms.Label
+    Friend WithEvents _label16 As System.Windows.Forms.Label
+    Friend WithEvents _label17 As System.Windows.Forms.Label
+    Friend WithEvents _label18 As System.Windows.Forms.Label
+    Friend WithEvents _label19 As System.Windows.Forms.Label
+    Friend WithEvents _label20 As System.Windows.Forms.Label
+    Friend WithEvents _label21 As System.Windows.Forms.Label
+    Friend WithEvents _label22 As System.Windows.Forms.Label
+    Friend WithEvents _label23 As System.Windows.Forms.Label
+    Friend WithEvents _label24 As System.Windows.Forms.Label
+    Friend WithEvents _label25 As System.Windows.Forms.Label
+    Friend WithEvents _label26 As System.Windows.Forms.Label
+    Friend WithEvents _label27 As System.Windows.Forms.Label
+    Friend WithEvents _label28 As System.Windows.Forms.Label
+    Friend WithEvents _label29 As System.Windows.Forms.Label
+    Friend WithEvents _label30 As System.Windows.Forms.Label
+    Friend WithEvents _label31 As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput7TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput0TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput1TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput6TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput5TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput4TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput3TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput2TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _label48 As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput7Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput5Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput4Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput3Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput2Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput1Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput0Label As System.Windows.Forms.Label
+    Friend WithEvents _digitalInput6Label As System.Windows.Forms.Label
+    Friend WithEvents _dataView3 As System.Data.DataView
+    Friend WithEvents _label32 As System.Windows.Forms.Label
+    Friend WithEvents _label33 As System.Windows.Forms.Label
+    Friend WithEvents _label34 As System.Windows.Forms.Label
+    Friend WithEvents _label35 As System.Windows.Forms.Label
+    Friend WithEvents _label36 As System.Windows.Forms.Label
+    Friend WithEvents _label37 As System.Windows.Forms.Label
+    Friend WithEvents _label38 As System.Windows.Forms.Label
+    Friend WithEvents _label39 As System.Windows.Forms.Label
+    Friend WithEvents _label40 As System.Windows.Forms.Label
+    Friend WithEvents _label41 As System.Windows.Forms.Label
+    Friend WithEvents _label42 As System.Windows.Forms.Label
+    Friend WithEvents _label43 As System.Windows.Forms.Label
+    Friend WithEvents _label44 As System.Windows.Forms.Label
+    Friend WithEvents _label45 As System.Windows.Forms.Label
+    Friend WithEvents _label46 As System.Windows.Forms.Label
+    Friend WithEvents _dateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents _label49 As System.Windows.Forms.Label
+    Friend WithEvents _label50 As System.Windows.Forms.Label
+    Friend WithEvents _valueColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents _label51 As System.Windows.Forms.Label
+    Friend WithEvents _label52 As System.Windows.Forms.Label
+    Friend WithEvents _label53 As System.Windows.Forms.Label
+    Friend WithEvents _label54 As System.Windows.Forms.Label
+    Friend WithEvents _label55 As System.Windows.Forms.Label
+    Friend WithEvents _label56 As System.Windows.Forms.Label
+    Friend WithEvents _label57 As System.Windows.Forms.Label
+    Friend WithEvents _label58 As System.Windows.Forms.Label
+    Friend WithEvents _quitButton As System.Windows.Forms.Button
+    Friend WithEvents _label59 As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput7TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput0TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput1TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput6TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput5TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput4TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput3TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _relayOutput2TextLabel As System.Windows.Forms.Label
+    Friend WithEvents _label76 As System.Windows.Forms.Label
+    Friend WithEvents _label77 As System.Windows.Forms.Label
+    Friend WithEvents _label78 As System.Windows.Forms.Label
+    Friend WithEvents _label79 As System.Windows.Forms.Label
+    Friend WithEvents _label80 As System.Windows.Forms.Label
+    Friend WithEvents _label81 As System.Windows.Forms.Label
+    Friend WithEvents _label82 As System.Windows.Forms.Label
+    Friend WithEvents _label84 As System.Windows.Forms.Label
+    Friend WithEvents _label83 As System.Windows.Forms.Label
+    Friend WithEvents _label85 As System.Windows.Forms.Label
+    Friend WithEvents _label86 As System.Windows.Forms.Label
+    Friend WithEvents _label87 As System.Windows.Forms.Label
+    Friend WithEvents _label88 As System.Windows.Forms.Label
+    Friend WithEvents _label89 As System.Windows.Forms.Label
+    Friend WithEvents _label90 As System.Windows.Forms.Label
+    Friend WithEvents _openFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents _relayOutput0Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput1Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput2Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput3Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput4Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput7Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput5Button As System.Windows.Forms.Button
+    Friend WithEvents _relayOutput6Button As System.Windows.Forms.Button
+    Friend WithEvents _menuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents _logMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _configMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _fileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _timer3 As System.Windows.Forms.Timer
+    Friend WithEvents _serverStatusLabel As System.Windows.Forms.Label
+    Friend WithEvents _testOutput1CheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents _testOutput2CheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents _test61Label As System.Windows.Forms.Label
+    Friend WithEvents _inputCheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents _inputCheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents _inputCheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents _inputCheckBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents _helpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _viewLogMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _startRecordingMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _connectionLabel As System.Windows.Forms.Label
+    Friend WithEvents _testButton6 As System.Windows.Forms.Button
+    Friend WithEvents _testButton7 As System.Windows.Forms.Button
+    Friend WithEvents _testButton4 As System.Windows.Forms.Button
+    Friend WithEvents _testButton3 As System.Windows.Forms.Button
+    Friend WithEvents _testButton2 As System.Windows.Forms.Button
+    Friend WithEvents _powerCalcLabel As System.Windows.Forms.Label
+    Friend WithEvents _createMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _modifyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _deleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _loadMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _autoTopButton As System.Windows.Forms.Button
+    Friend WithEvents _ratiometricCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents _analogUnit7Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit6Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit5Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit4Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit3Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit2Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit1Label As System.Windows.Forms.Label
+    Friend WithEvents _analogUnit0Label As System.Windows.Forms.Label
+    Friend WithEvents _label47 As System.Windows.Forms.Label
+
+    Public IdUser As String = String.Empty
+    ''' <summary>
+    ''' The path ends with a backslash so a subkey or value name can be appended directly.
+    ''' </summary>
+    Public Chemin_HKCU As String = "SOFTWARE\TALVINOR_automat\"
+
+    Public la1018_reseau As Boolean = False
+    Public DevicePassword As String = String.Empty
+    ''' <summary>
+    ''' With WithEvents, every Handles Board.* handler is attached to whatever object this field
+    ''' holds, so assigning a new InterfaceKit moves the handlers to it. The kit is created with the
+    ''' form but is not opened here.
+    ''' </summary>
+    Public WithEvents Board As New Phidgets.InterfaceKit
+    Friend WithEvents _phidgetManager As Phidgets.Manager
+    Friend WithEvents _phidgetError As Phidgets.PhidgetException
+
+    'Déclaration des objets moniteur et tests
+    Public Form20 As New Form2
+    ''' <summary>
+    ''' Each of these forms has one instance, created when MainForm is constructed.
+    ''' </summary>
+    Public Log_Form As New Form3
+    Public Form40 As New Form4
+
+#End Region
+
+#Region "Déclaration variable log"
+
+    Public fichier_logE_en_cours As String = String.Empty
+    ''' <summary>
+    ''' Short tops out at 32767, and incrementing past it raises OverflowException unless integer
+    ''' overflow checks are turned off.
+    ''' </summary>
+    Public Num_fichier_log As Short = 1
+    Public fichier_LogE_actif As Boolean = False  'variable pour indiquer si un fichier est actif ou pas - Donc "si true alors on dispose d'un fichier de log pour y stocker les données
+    ''' <summary>
+    ''' This relative path is resolved against the process current directory, not the executable
+    ''' folder. Launching from another directory changes which file is read.
+    ''' </summary>
+    Public fichier_config As String = "Config\Config_acq.ini"
+
+#End Region
+
+#Region "Déclaration des variables Publiques Courriels"
+
+    ''' <summary>
+    ''' These three start as Nothing, unlike IdUser and the log file name, which start empty, so
+    ''' checks must cover both cases.
+    ''' </summary>
+    Public Adresse_mail_Exp As String
+    Public Adresse_mail_Dest As String
+    Public Serveur_smtp As String
+
+    ''' <summary>
+    ''' These are held as text and must be converted before any numeric comparison.
+    ''' </summary>
+    Public Taille_log As String
+    Public Envoi_mail_Ok As String
+
+#End Region
+
+#Region "Déclaration des variables Publiques Entrées Analogiques"
+
+
+    ''' <summary>
+    ''' VB declares the upper bound, so (8) gives nine slots, 0 to 8, while the form has eight
+    ''' analog labels for 0 to 7. The (10) arrays below give eleven slots, 0 to 10.
+    ''' </summary>
+    Public AnalogInputLabels(8) As Label
+    ''' <summary>
+    ''' Arrays in these regions mix bounds 8 and 10, so a loop running to 10 over all of them throws
+    ''' IndexOutOfRangeException on the (8) ones. Size each loop by the array it indexes.
+    ''' </summary>
+    Public T_EA_valeur_B(8) As Label
+    Public T_EA_txt(10) As Label
+    Public AnalogInputUnitLabels(8) As Label
+    Public T_EA_actif(10) As Boolean
+    Public T_EA_log(10) As Boolean
+    ''' <summary>
+    ''' Short limits both offsets and sensitivities to the range -32768 to 32767.
+    ''' </summary>
+    Public T_EA_décalage(10) As Short
+    Public Sensibilité(10) As Short
+
+    Public T_EA_Type_capt(10) As Single  'tableau servant à donner la valeur des coefficients
+    Public AnalogInputMinValues(10) As Single
+    Public AnalogInputBiases(10) As Single
+
+#End Region
+
+#Region "Déclaration des variables Publiques Entrées Logiques"
+
+    Public DigitalInputLabels(8) As Label
+    Public T_EL_valeur_B(8) As Label
+    Public T_EL_txt(10) As Label
+    Public T_EL_actif(10) As Boolean
+    Public T_EL_log(10) As Boolean
+    Public T_EL_valeur_CPT(10) As Label
+    Public DigitalInputNames(10) As String
+    Public T_EL_valeur_CAL(10) As Label
+
+    Public T_EL_predivise(10) As Short
+    Public T_EL_temp_CPT(10) As String
+    Public T_EL_Type_capt(10) As String
+
+    Public DigitalInputMinValues(10) As Single
+    Public DigitalInputMaxValues(10) As Single
+#End Region
+
+#Region "Déclaration des variables Publiques Sorties Logiques"
+
+    Public RelayOutputButtons(8) As Button
+    Public RelayOutputLabels(8) As Label
+    Public T_SL_txt(10) As Label
+    Public T_SL_cons(10) As Label
+    Public T_SL_valeur_B(8) As CheckBox
+    Public T_SL_actif(10) As Boolean
+    Public T_SL_log(10) As Boolean
+    Public RelayOutputNames(10) As String
+    Public T_SL_valeur_CAL(10) As Label
+
+    Public T_SL_Type_capt(10) As String
+    Public RelayOutputMinValues(10) As Single
+    Public RelayOutputMaxValues(10) As Single
+
+#End Region
+
+
+#Region "Déclaration des variables Publiques d'autres paramétrages Table de config"
+
+    ''' <summary>
+    ''' There are eleven rows, 0 to 10, and each is Nothing until it is filled.
+    ''' </summary>
+    Public leslignes_config(10) As DataRow
+    Public Config_selectionnee As String
+
+    ''' <summary>
+    ''' The index starts at 0, which is a valid index into every array above.
+    ''' </summary>
+    Dim _currentIndex As Short
+
+
+#End Region
+
+#Region "Déclaration des variables Publiques Entrées et Sorties"
+
+    Public simulation As Boolean = False     'si la variable est True, c'est qu'il faut simuler le fonctionnement
+
+#End Region
+
+#Region "Déclaration des variables Publiques Serveur"
+
+    Public serveur As Boolean = False
+
+
+#End Region
+
+#Region "Port serie"
+    Public LPortes As New List(Of Door)
+#End Region
+
+
+#Region "Déclaration des variables Publiques langues"
+
+    Public MessageBoxTexts(50) As String
+    ''' <summary>
+    ''' Resources are looked up by the full name Acquisition.LNG in this assembly, plus satellite
+    ''' assemblies for other cultures. Renaming the namespace or the resource file makes lookups
+    ''' throw MissingManifestResourceException.
+    ''' </summary>
+    Private _resourceManager As System.Resources.ResourceManager = New System.Resources.ResourceManager("Acquisition.LNG", System.Reflection.Assembly.GetExecutingAssembly())  'permet de gérer la langue
+
+    ''' <summary>
+    ''' The UI culture is copied once, when the form is built, so changing the thread culture later
+    ''' does not change this field.
+    ''' </summary>
+    Private _uiCulture As System.Globalization.CultureInfo = New System.Globalization.CultureInfo(System.Globalization.CultureInfo.CurrentUICulture.Name)    'vers langue UI
+    ''' <summary>
+    ''' A fixed culture keeps a dot as the decimal separator on every machine. For example, 3.5
+    ''' stays "3.5" rather than becoming "3,5" under a French system setting.
+    ''' </summary>
+    Private _numberCulture As Globalization.CultureInfo = New System.Globalization.CultureInfo("en-US")    'vers Anglais
+    ''' <summary>
+    ''' Dates use day-first order here, so 05/03 reads as 5 March whatever the system culture is.
+    ''' </summary>
+    Private _dateCulture As Globalization.CultureInfo = New System.Globalization.CultureInfo("fr-FR")    'vers Français
+
+    ''' <summary>
+    ''' A single ToolTip instance serves all controls on the form.
+    ''' </summary>
+    Private _toolTip As ToolTip = New ToolTip ' permet de gérer les tooltip
+
+
+#End Region
+
+    ''' <summary>
+    ''' The field initializers above, including Board, the three form instances, the cultures and
+    ''' the resource manager, run before this body. They exist before InitializeComponent builds the
+    ''' controls. Controls must not be touched until InitializeComponent returns.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' _components stays Nothing when the designer added no container-owned component, and
+        ' AndAlso keeps that case from throwing.
+        If disposing AndAlso _components IsNot Nothing Then
+            _components.Dispose()
+        End If
+        ' This runs on both paths, including disposing = False, so the base form's own cleanup
+        ' always happens.
+        MyBase.Dispose(disposing)
+    End Sub
+
+End Class
