@@ -208,23 +208,23 @@ Public Class Form1
 
             End If
             If Envoi_mail_Ok = String.Empty Then
-                DS_F1.AppliConfig.Rows.Add("mail_debut_ok", "mail_debut_ok")
+                DS_F1.AppliConfig.Rows.Add("mail_debut_ok", "False")
 
             End If
             If mail_test_on = String.Empty Then
-                DS_F1.AppliConfig.Rows.Add("mail_test_on", "mail_debut_ok")
+                DS_F1.AppliConfig.Rows.Add("mail_test_on", "False")
 
             End If
             If mail_test_periode = String.Empty Then
-                DS_F1.AppliConfig.Rows.Add("mail_test_periode", "mail_test_periode")
+                DS_F1.AppliConfig.Rows.Add("mail_test_periode", "60")
 
             End If
             DS_F1.AppliConfig.AcceptChanges()
             DS_F1.WriteXml(fichier_config)
         End Try
 
-        ' Only the exact lowercase text "true" enables the test mail.
-        If mail_test_on = "true" Then
+        ' The text "True", as Form4 stores a ticked box, enables the test mail.
+        If mail_test_on = "True" Then
             ' The period is in minutes. Example: 15 gives 15 × 1000 × 60 = 900000 ms. It must be a
             ' positive number, because the timer rejects an interval of 0.
             Me.Timer2.Interval = mail_test_periode * 1000 * 60
@@ -313,7 +313,7 @@ Public Class Form1
 
             For Each unelignecapteur In DS_F1.Config
 
-                If unelignecapteur.Id_Config1 = "Config_2" Then
+                If unelignecapteur.Id_Config = "Config_2" Then
 
                     unelignecapteur.Activee = False
                     If unelignecapteur.Type = "Digital_Output" And unelignecapteur.Numero = "0" Then
@@ -338,10 +338,10 @@ Public Class Form1
                     End If
                 End If
 
-                If unelignecapteur.Id_Config1 = "Config_1" Then
+                If unelignecapteur.Id_Config = "Config_1" Then
                     unelignecapteur.Activee = False
                 End If
-                If unelignecapteur.Id_Config1 = "Config_3" Then
+                If unelignecapteur.Id_Config = "Config_3" Then
                     unelignecapteur.Activee = True
                     Select Case unelignecapteur.Type
                         Case "Digital_Output"
@@ -353,7 +353,7 @@ Public Class Form1
                     End Select
 
                 End If
-                If unelignecapteur.Id_Config1 = "Config_4" Then
+                If unelignecapteur.Id_Config = "Config_4" Then
                     unelignecapteur.Activee = False
 
                     If unelignecapteur.Type = "Digital_Output" Then
@@ -421,7 +421,7 @@ Public Class Form1
         DV_Config_Titre.Table = DS_F1.Config
         ' Only active channels appear in this view, grouped by configuration id.
         DV_Config_Titre.RowFilter = "Activee=True"
-        DV_Config_Titre.Sort = "Id_Config1"
+        DV_Config_Titre.Sort = "Id_Config"
         DV_Carte_Liste.Table = DS_F1.Carte
         DV_Capteur.Table = DS_F1.Capteur
         ' The filter is an exact match on info. Rows marked "name_relais", "nom_thermocouple" and
@@ -472,29 +472,29 @@ Public Class Form1
         t_true = True
         ' Each configuration gets one "Titre" row, then 8 rows for each of the three channel
         ' types: 25 rows per configuration.
-        DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, True, lform, "Config-libelle", ldigit, True)
+        DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, True, lform, "NO", ldigit, True)
         Dim i As Short = 0
         Dim j As Short = 0
         For i = 0 To 7
             ltype = "Digital_Output"
-            ' Str puts a leading space before non-negative numbers. Numero is therefore stored as
-            ' " 0" to " 7", and a label reads, for example, "Sortie digitale 1 (voie 0)".
-            lnumero = Str(i)
+            ' Numero is stored trimmed, "0" to "7", as Lecture_config compares it. Str's leading
+            ' space stays in the label, which reads, for example, "Sortie digitale 1 (voie 0)".
+            lnumero = Trim(Str(i))
             llibelle = "Sortie digitale" + Str(i + 1) + " (voie" + Str(i) + ")"
-            DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, t_true, lform, "Config-libelle", ldigit, True)
+            DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, t_true, lform, "NO", ldigit, True)
         Next
         For i = 0 To 7
             ltype = "Voltage_Ratio_Input"
-            lnumero = Str(i)
+            lnumero = Trim(Str(i))
             llibelle = "Entrée ratio" + Str(i + 1) + " (voie" + Str(i) + ")"
-            DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, t_true, lform, "Config-libelle", ldigit, True)
+            DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, t_true, lform, "NO", ldigit, True)
         Next
 
         For i = 0 To 7
             ltype = "Voltage_Input"
-            lnumero = Str(i)
+            lnumero = Trim(Str(i))
             llibelle = "Entrée tension" + Str(i + 1) + " (voie" + Str(i) + ")"
-            DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, t_true, lform, "Config-libelle", ldigit, True)
+            DS_F1.Config.AddConfigRow(carte, ltype, lnumero, llibelle, lcapteur, ldiviseur, False, t_true, lform, "NO", ldigit, True)
         Next
         DS_F1.Config.AcceptChanges()
         ' The file is rewritten after every configuration, so an interruption still leaves a
@@ -692,7 +692,7 @@ Public Class Form1
 
         dts3.Log.Columns.Add("ladate0", GetType(Date), "ladate")
 
-        datev = dts3.Log.AsDataView
+        datev = New DataView(dts3.Log)
         datev.Table = dts3.Log
         datev.Sort = "ladate0 ASC"
 
@@ -872,10 +872,10 @@ Public Class Form1
 
 
     Private Sub VersionIllimitéeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VersionIllimitéeToolStripMenuItem.Click
-        Monitoring.Top = 100
-        Monitoring.Left = 100
-        Monitoring.WindowState = FormWindowState.Normal
-        Monitoring.ShowDialog()
+        Validation.Top = 100
+        Validation.Left = 100
+        Validation.WindowState = FormWindowState.Normal
+        Validation.ShowDialog()
     End Sub
 
     Private Sub NouvelEssaiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -934,11 +934,11 @@ Public Class Form1
             Catch ex As Exception
             End Try
 
-            If Monitoring.Visible = False Then
+            If Validation.Visible = False Then
                 MsgBox(sinfo(10))
                 Me.Timer2.Stop()
 
-                Monitoring.ShowDialog()
+                Validation.ShowDialog()
                 Me.Close()
             End If
 
@@ -955,11 +955,11 @@ Public Class Form1
         End Try
         Cle_Reg.Close()
 
-        If Monitoring.Visible = False Then
+        If Validation.Visible = False Then
             MsgBox(sinfo(11))
             Me.Timer2.Stop()
 
-            Monitoring.ShowDialog()
+            Validation.ShowDialog()
             Me.Close()
         End If
     End Sub
@@ -1470,7 +1470,7 @@ Public Class Form1
         compteur += 1
 
         tndf = affiche_interface(sinfo(22) + compteur.ToString)
-        LesFenetres(tndf).Simulation()
+        LesFenetres(tndf).Simule_connexion_Click()
 
     End Sub
 
@@ -1546,7 +1546,7 @@ Public Class Form1
     End Sub
 
     Private Sub ConfigurationGénéraleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigurationGénéraleToolStripMenuItem.Click
-        Config_Generale.ShowDialog()
+        Form4.ShowDialog()
     End Sub
 
     Private Sub VoirUnLogToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VoirUnLogToolStripMenuItem.Click, AjouterLesLogsToolStripMenuItem.Click
@@ -1570,8 +1570,8 @@ Public Class Form1
 
         ' The schema comes from the first file. Rows from all the selected files are appended to
         ' table 0.
-        f.GetDataSet.ReadXmlSchema(Me.OpenFileDialog1.FileNames(0))
-        Me.dtF1 = f.GetDataSet.Tables(0)
+        f.Dataset3.ReadXmlSchema(Me.OpenFileDialog1.FileNames(0))
+        Me.dtF1 = f.Dataset3.Tables(0)
 
         Dim nombreficlu As Short = Me.OpenFileDialog1.FileNames.GetLength(0)
         f.Text = Me.OpenFileDialog1.SafeFileNames(0)
@@ -1582,7 +1582,7 @@ Public Class Form1
             Me.dtF1.ReadXml(Me.OpenFileDialog1.FileNames(i))
         Next
 
-        f.GetResultsGrid.DataSource = f.GetDataSet.Tables(0)
+        f.DataGridView2.DataSource = f.Dataset3.Tables(0)
 
         f.Top = Me.Top + 23
         f.Left = Me.Left + 450
@@ -1604,7 +1604,7 @@ Public Class Form1
     End Sub
 
     Private Sub GérerLaListeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GérerLaListeToolStripMenuItem.Click
-        Form5.Show()
+        Liste_Cnx.Show()
 
     End Sub
 
@@ -1703,7 +1703,7 @@ Public Class Form1
                         If dropdown.GetType.ToString.Contains("ToolStripMenuItem") Then
                             For Each item In dropdown.DropDownItems
 
-                                If item.GetType.ToString.Contains("ToolStripItem") Then
+                                If item.GetType.ToString.Contains("ToolStripSeparator") Then
                                     If item.Name = "ToolStripSeparator2" Then
                                         GoTo suivant
                                     End If

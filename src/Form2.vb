@@ -24,7 +24,7 @@ Public Class Form2
     ''' </summary>
     Dim gestionnaireRessources As New ResourceManager("Acquisition.Resource1_fr", Assembly.GetExecutingAssembly())
     Dim cultureManagerFR As New System.Globalization.CultureInfo("fr-FR")
-    Dim cultureManagerEN As New System.Globalization.CultureInfo("en-EN")
+    Dim cultureManagerEN As New System.Globalization.CultureInfo("en-US")
     Dim cultureManagerES As New System.Globalization.CultureInfo("es-ES")
     Dim index_combo_num As Short
     Dim index_combo_type As Short
@@ -33,10 +33,10 @@ Public Class Form2
         '------------------------------------------------------------------------------------------------
         'Chargement de la console de configuration détaillée
         '------------------------------------------------------------------------------------------------
-        Select Case My.Application.ce.langue
-            Case "Anglais" : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerEN
-            Case "Français" : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerFR
-            Case "Espagnol" : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerES
+        Select Case My.Forms.Form1.langue
+            Case "en" : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerEN
+            Case "fr" : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerFR
+            Case "es" : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerES
             ' Any language other than the three known ones falls back to French.
             Case Else : Threading.Thread.CurrentThread.CurrentUICulture = cultureManagerFR
         End Select
@@ -47,7 +47,7 @@ Public Class Form2
         NumericUpDown2.Minimum = 1
         NumericUpDown3.Minimum = 1
         Combo_Num_voie.DataSource = dataview10
-        Combo_Num_voie.DisplayMember = "NumVoie"
+        Combo_Num_voie.DisplayMember = "Numero"
         Combo_Num_voie.SelectedText = String.Empty
         Combo_Num_voie.Enabled = True
         Dim tableau_type_voie() As String = New String() {"EA", "EL", "SL"}
@@ -86,7 +86,7 @@ Public Class Form2
         nonf_texte.Hide()
         ' Single quotes in the configuration name are doubled so the name stays one literal in the
         ' RowFilter expression.
-        Dim ConfigSelect = "sens='IN' AND Carte_associee LIKE 'USB' AND ConfigName LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
+        Dim ConfigSelect = "Type='Voltage_Ratio_Input' AND Id_Config LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
         dataview10.RowFilter = ConfigSelect
         ' Val turns the channel text into the row position in the filtered view and the index into
         ' MainForm's per-channel arrays; "01" gives 1.
@@ -103,13 +103,13 @@ Public Class Form2
         Val_C.DataBindings.Add(New Binding("Text", Form10.AnalogInputLabels(voie_en_cours2), "Text"))
         Libelle.Text = dataview10.Item(voie_en_cours2).Item("Libelle")
         CheckBox_log.Checked = dataview10.Item(voie_en_cours2).Item("log")
-        CheckBox_Actif.Checked = dataview10.Item(voie_en_cours2).Item("actif")
+        CheckBox_Actif.Checked = dataview10.Item(voie_en_cours2).Item("Activee")
         NumericUpDown1.Text = dataview10.Item(voie_en_cours2).Item("sensibilité")
         NumericUpDown2.Text = dataview10.Item(voie_en_cours2).Item("Sensibilite")
         ' Only the EA loader sets this table. EL and SL rely on it having been set at load.
         dataview11.Table = dataset120.Tables("Capteur")
         dataview11.Sort = "Capteur"
-        dataview11.RowFilter = ("type_capt = 'EA'")
+        dataview11.RowFilter = ("Type = 'Voltage_Ratio_Input'")
         Combo_capteur.DataSource = dataview11
         Combo_capteur.DisplayMember = "Capteur"
         ' The stored sensor is selected after DataSource is set, since binding a new source
@@ -133,7 +133,7 @@ Public Class Form2
         Combo_nonf.Show()
         Etat_repos.Show()
         nonf_texte.Show()
-        Dim ConfigSelect = "sens='IN' AND NOT (Carte_associee LIKE 'USB') AND ConfigName LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
+        Dim ConfigSelect = "Type='Voltage_Input' AND Id_Config LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
         dataview10.RowFilter = ConfigSelect
         voie_en_cours = Val(NumVoie)
         Dim voie_en_cours2 As Short = voie_en_cours
@@ -141,9 +141,9 @@ Public Class Form2
         Val_B.DataBindings.Clear()
         Val_B.DataBindings.Add(New Binding("Text", Form10.T_EL_valeur_B(voie_en_cours2), "Text"))
         Val_C.DataBindings.Clear()
-        ' A CPT input shows its counted value and the pre-divider. Other inputs show the
+        ' A COMPTEUR input shows its counted value and the pre-divider. Other inputs show the
         ' calculated value.
-        If Form10.T_EL_Type_capt(voie_en_cours2) = "CPT" Then
+        If Form10.T_EL_Type_capt(voie_en_cours2) = "COMPTEUR" Then
             Val_C.DataBindings.Add(New Binding("Text", Form10.T_EL_valeur_CPT(voie_en_cours2), "Text"))
             NumericUpDown3.Visible = True
             Diviseur.Visible = True
@@ -154,13 +154,13 @@ Public Class Form2
         End If
         Libelle.Text = dataview10.Item(voie_en_cours2).Item("Libelle")
         CheckBox_log.Checked = dataview10.Item(voie_en_cours2).Item("log")
-        CheckBox_Actif.Checked = dataview10.Item(voie_en_cours2).Item("actif")
+        CheckBox_Actif.Checked = dataview10.Item(voie_en_cours2).Item("Activee")
         Combo_nonf.Text = dataview10.Item(voie_en_cours2).Item("NO")
         ' An empty divider reads as 0. The NumericUpDown3 handler then raises it to 1.
         NumericUpDown3.Text = Val(dataview10.Item(voie_en_cours2).Item("Diviseur"))
         If CheckBox_Actif.Checked = True Then NumericUpDown3.Enabled = True
         dataview11.Sort = "Capteur"
-        dataview11.RowFilter = ("type_capt = 'EL'")
+        dataview11.RowFilter = ("Type = 'Voltage_Input'")
         Combo_capteur.DataSource = dataview11
         Combo_capteur.DisplayMember = "Capteur"
         Combo_capteur.Text = dataview10.Item(voie_en_cours2).Item("Capteur")
@@ -180,7 +180,7 @@ Public Class Form2
         Combo_nonf.Show()
         Etat_repos.Show()
         nonf_texte.Show()
-        Dim ConfigSelect = "sens='OUT' AND ConfigName LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
+        Dim ConfigSelect = "Type='Digital_Output' AND Id_Config LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
         dataview10.RowFilter = ConfigSelect
         voie_en_cours = Val(NumVoie)
         Dim voie_en_cours2 As Short = voie_en_cours
@@ -193,10 +193,10 @@ Public Class Form2
         Val_C.DataBindings.Add(New Binding("Text", Form10.T_SL_valeur_CAL(voie_en_cours2), "Text"))
         Libelle.Text = dataview10.Item(voie_en_cours2).Item("Libelle")
         CheckBox_log.Checked = dataview10.Item(voie_en_cours2).Item("log")
-        CheckBox_Actif.Checked = dataview10.Item(voie_en_cours2).Item("actif")
+        CheckBox_Actif.Checked = dataview10.Item(voie_en_cours2).Item("Activee")
         Combo_nonf.Text = dataview10.Item(voie_en_cours2).Item("NO")
         dataview11.Sort = "Capteur"
-        dataview11.RowFilter = ("type_capt = 'SL'")
+        dataview11.RowFilter = ("Type = 'Digital_Output'")
         Combo_capteur.DataSource = dataview11
         Combo_capteur.DisplayMember = "Capteur"
         Combo_capteur.Text = dataview10.Item(voie_en_cours2).Item("Capteur")
@@ -228,7 +228,7 @@ Public Class Form2
         'Sauvegarde des modifications apportées dans la config détaillée
         '-----------------------------------------------------------------
         dataview10.Item(voie_en_cours)("log") = CheckBox_log.Checked
-        dataview10.Item(voie_en_cours)("actif") = CheckBox_Actif.Checked
+        dataview10.Item(voie_en_cours)("Activee") = CheckBox_Actif.Checked
         dataview10.Item(voie_en_cours)("Libelle") = Libelle.Text
         dataview10.Item(voie_en_cours)("sensibilité") = NumericUpDown1.Text
         dataview10.Item(voie_en_cours)("Sensibilite") = NumericUpDown2.Text
@@ -238,7 +238,7 @@ Public Class Form2
         ' AcceptChanges marks the rows unchanged before the whole dataset is written to the
         ' configuration file.
         dataset120.AcceptChanges()
-        dataset120.WriteXml(My.Application.ce.fichier_config)
+        dataset120.WriteXml(My.Forms.Form1.fichier_config)
         Enregistrer.Enabled = False
         ' MainForm reloads the channel type just saved so its display uses the new values.
         Select Case Combo_type_voie.Text
@@ -263,8 +263,8 @@ Public Class Form2
             NumericUpDown1.Enabled = True
             Val_C.Enabled = True
             NumericUpDown2.Enabled = True
-            ' The divider is only re-enabled for a CPT sensor, as in the sensor combo handler.
-            If Combo_capteur.Text = "CPT" Then NumericUpDown3.Enabled = True
+            ' The divider is only re-enabled for a COMPTEUR sensor, as in the sensor combo handler.
+            If Combo_capteur.Text = "COMPTEUR" Then NumericUpDown3.Enabled = True
             Combo_nonf.Enabled = True
         Else
             Libelle.Enabled = False
@@ -314,17 +314,17 @@ Public Class Form2
         type_voie_en_cours = type_choisi
         Select Case type_choisi
             Case "EA"
-                ConfigSelect = "sens='IN' AND Carte_associee LIKE 'USB' AND ConfigName LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
+                ConfigSelect = "Type='Voltage_Ratio_Input' AND Id_Config LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
                 dataview10.RowFilter = ConfigSelect
                 EA_Configuration_detaillé(Combo_Num_voie.Text)
                 Type_voie.Text = msgboxF(1)
             Case "EL"
-                ConfigSelect = "sens='IN' AND NOT (Carte_associee LIKE 'USB') AND ConfigName LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
+                ConfigSelect = "Type='Voltage_Input' AND Id_Config LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
                 dataview10.RowFilter = ConfigSelect
                 EL_Configuration_detaillé(Combo_Num_voie.Text)
                 Type_voie.Text = msgboxF(2)
             Case "SL"
-                ConfigSelect = "sens='OUT' AND ConfigName LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
+                ConfigSelect = "Type='Digital_Output' AND Id_Config LIKE '" & Replace(Form10.Config_selectionnee, "'", "''") & "'"
                 dataview10.RowFilter = ConfigSelect
                 SL_Configuration_detaillé(Combo_Num_voie.Text)
                 Type_voie.Text = msgboxF(3)
@@ -368,7 +368,7 @@ Public Class Form2
     ''' </summary>
     Private Sub Combo_capteur_selectionnChangé(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo_capteur.SelectedIndexChanged
         Enregistrer.Enabled = True
-        If Combo_capteur.Text = "CPT" Then
+        If Combo_capteur.Text = "COMPTEUR" Then
             NumericUpDown3.Visible = True
             If CheckBox_Actif.Checked = True Then
                 NumericUpDown3.Enabled = True

@@ -55,7 +55,7 @@ Partial Class Form3
         Me.DataGridView2.AutoGenerateColumns = False
         Me.DataGridView2.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView2.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.LadateDataGridViewTextBoxColumn, Me.VoieDataGridViewTextBoxColumn, Me.LibelleDataGridViewTextBoxColumn, Me.ValeurDataGridViewTextBoxColumn})
-        Me.DataGridView2.DataMember = "Historique"
+        Me.DataGridView2.DataMember = "Log"
         Me.DataGridView2.DataSource = Me.Dataset3
         Me.DataGridView2.Name = "DataGridView2"
         '

@@ -17,15 +17,15 @@ Public Class Form3
         ' appended after the translated title.
         Dim paramplus As String = sender.Text.ToString
         'Gestion de la langue
-        Dim lalang As String = MyInstanceProvider.ap().ce().langue
+        Dim lalang As String = My.Forms.Form1.langue
         Select Case lalang
-            Case "frf"
+            Case "fr"
                 ' The UI culture must be set before Traduction, because rm.GetString resolves
                 ' against the current thread's UI culture.
                 System.Threading.Thread.CurrentThread.CurrentUICulture = UICultureFR
-            Case "eng"
+            Case "en"
                 System.Threading.Thread.CurrentThread.CurrentUICulture = UICultureAngl
-            Case "spa"
+            Case "es"
                 System.Threading.Thread.CurrentThread.CurrentUICulture = UICultureEsp
             ' Missing or unrecognised language codes fall back to English.
             Case Else

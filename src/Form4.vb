@@ -11,22 +11,22 @@ Public Class Form4
     Private traductionform As New System.Resources.ResourceManager("acquisition.AcqForm4", System.Reflection.Assembly.GetExecutingAssembly)
     Private cult_chti As New CultureInfo("en-GB")
     Private cult_pof As New CultureInfo("fr-FR")
-    Private cult_deu As New CultureInfo("de-DE")
+    Private cult_esp As New CultureInfo("es-ES")
 
     Private Sub configuration_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Me.Top = Programme.ap.Top + 23
-        Me.Left = Programme.ap.Left + 330
+        Me.Top = My.Forms.Form1.Top + 23
+        Me.Left = My.Forms.Form1.Left + 330
 
         ' The culture must be set before Traduction, because GetString reads CurrentUICulture. Any
         ' unknown code falls back to English.
-        Select Case Programme.ap.langue
-            Case "Fr"
+        Select Case My.Forms.Form1.langue
+            Case "fr"
                 Thread.CurrentThread.CurrentUICulture = cult_pof
 
-            Case "Gb"
+            Case "en"
                 Thread.CurrentThread.CurrentUICulture = cult_chti
-            Case "De"
-                Thread.CurrentThread.CurrentUICulture = cult_deu
+            Case "es"
+                Thread.CurrentThread.CurrentUICulture = cult_esp
 
             Case Else
                 Thread.CurrentThread.CurrentUICulture = cult_chti
@@ -38,15 +38,15 @@ Public Class Form4
         ' Set before the stored period is loaded below, so the period field never goes under 1
         ' minute.
         Me.MailTestPeriodNumeric.Minimum = 1
-        dtb = Programme.ap.DS_F1.Tables("MAIL_CONFIG")
+        dtb = My.Forms.Form1.DS_F1.Tables("AppliConfig")
         ' Find looks rows up by primary key, and column 1 holds the value. Every key used here
-        ' must exist as a row in MAIL_CONFIG.
-        Me.SenderAddressTextBox.Text = dtb.Rows.Find("adresse_exp")(1)
-        Me.RecipientAddressTextBox.Text = dtb.Rows.Find("adresse_dest")(1)
+        ' must exist as a row in AppliConfig.
+        Me.SenderAddressTextBox.Text = dtb.Rows.Find("adresse_mail_exp")(1)
+        Me.RecipientAddressTextBox.Text = dtb.Rows.Find("adresse_mail_dest")(1)
         Me.SmtpServerTextBox.Text = dtb.Rows.Find("Serveur_smtp")(1)
         Me.LogSizeTextBox.Text = dtb.Rows.Find("Taille_log")(1)
 
-        Me.SendMailCheckBox.Checked = CBool(dtb.Rows.Find("Envoi_mail")(1))
+        Me.SendMailCheckBox.Checked = CBool(dtb.Rows.Find("mail_debut_ok")(1))
 
 
         ' Assigning these fires the CheckedChanged and TextChanged handlers, so opening the dialog
@@ -109,41 +109,41 @@ Public Class Form4
     Private Sub Form4_config_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
 
-        dtb.Rows.Find("adresse_exp")(1) = Me.SenderAddressTextBox.Text
-        dtb.Rows.Find("adresse_dest")(1) = Me.RecipientAddressTextBox.Text
+        dtb.Rows.Find("adresse_mail_exp")(1) = Me.SenderAddressTextBox.Text
+        dtb.Rows.Find("adresse_mail_dest")(1) = Me.RecipientAddressTextBox.Text
         dtb.Rows.Find("Serveur_smtp")(1) = Me.SmtpServerTextBox.Text
         dtb.Rows.Find("Taille_log")(1) = Me.LogSizeTextBox.Text
-        dtb.Rows.Find("Envoi_mail")(1) = Me.SendMailCheckBox.Checked
+        dtb.Rows.Find("mail_debut_ok")(1) = Me.SendMailCheckBox.Checked
         dtb.Rows.Find("mail_test_on")(1) = Me.MailTestEnabledCheckBox.Checked
         dtb.Rows.Find("mail_test_periode")(1) = Me.MailTestPeriodNumeric.Text
 
-        Programme.ap.Adresse_mail_Exp = Me.SenderAddressTextBox.Text
-        Programme.ap.Adresse_mail_Dest = Me.RecipientAddressTextBox.Text
-        Programme.ap.Serveur_smtp = Me.SmtpServerTextBox.Text
-        Programme.ap.Taille_log = Me.LogSizeTextBox.Text
-        Programme.ap.Envoi_mail_Ok = Me.SendMailCheckBox.Checked
-        Programme.ap.mail_test_on = Me.MailTestEnabledCheckBox.Checked
-        Programme.ap.mail_test_periode = Me.MailTestPeriodNumeric.Text
+        My.Forms.Form1.Adresse_mail_Exp = Me.SenderAddressTextBox.Text
+        My.Forms.Form1.Adresse_mail_Dest = Me.RecipientAddressTextBox.Text
+        My.Forms.Form1.Serveur_smtp = Me.SmtpServerTextBox.Text
+        My.Forms.Form1.Taille_log = Me.LogSizeTextBox.Text
+        My.Forms.Form1.Envoi_mail_Ok = Me.SendMailCheckBox.Checked
+        My.Forms.Form1.mail_test_on = Me.MailTestEnabledCheckBox.Checked
+        My.Forms.Form1.mail_test_periode = Me.MailTestPeriodNumeric.Text
 
         dtb.AcceptChanges()
-        Programme.ap.DS_F1.WriteXml(Programme.ap.fichier_config)
+        My.Forms.Form1.DS_F1.WriteXml(My.Forms.Form1.fichier_config)
 
     End Sub
 
     Private Sub mail_test_on_f4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MailTestEnabledCheckBox.CheckedChanged
         If Me.MailTestEnabledCheckBox.Checked Then
-            Programme.ap.timer_mail.Start()
+            My.Forms.Form1.Timer2.Start()
         Else
-            Programme.ap.timer_mail.Stop()
+            My.Forms.Form1.Timer2.Stop()
         End If
-        Programme.ap.mail_test_on = Me.MailTestEnabledCheckBox.Checked
+        My.Forms.Form1.mail_test_on = Me.MailTestEnabledCheckBox.Checked
     End Sub
 
     Private Sub mail_test_periode_f4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MailTestPeriodNumeric.TextChanged
         ' The period is in minutes and the interval in milliseconds, so 5 minutes gives 5 × 1000 ×
         ' 60 = 300000. Val gives 0 for empty or non-numeric text.
-        Programme.ap.timer_mail.Interval = Val(Me.MailTestPeriodNumeric.Text) * 1000 * 60
-        Programme.ap.mail_test_periode = Me.MailTestPeriodNumeric.Text
+        My.Forms.Form1.Timer2.Interval = Val(Me.MailTestPeriodNumeric.Text) * 1000 * 60
+        My.Forms.Form1.mail_test_periode = Me.MailTestPeriodNumeric.Text
     End Sub
 #Region "traduction"
 

@@ -98,7 +98,7 @@ Partial Class Liste_Cnx
         '
         'NumserieDataGridViewTextBoxColumn
         '
-        Me.NumserieDataGridViewTextBoxColumn.DataPropertyName = "Numserie"
+        Me.NumserieDataGridViewTextBoxColumn.DataPropertyName = "carte"
         resources.ApplyResources(Me.NumserieDataGridViewTextBoxColumn, "NumserieDataGridViewTextBoxColumn")
         Me.NumserieDataGridViewTextBoxColumn.Name = "NumserieDataGridViewTextBoxColumn"
         Me.NumserieDataGridViewTextBoxColumn.ReadOnly = True
@@ -119,7 +119,7 @@ Partial Class Liste_Cnx
         'LocaleDataGridViewTextBoxColumn
         '
         Me.LocaleDataGridViewTextBoxColumn.DataPropertyName = "Locale"
-        Me.LocaleDataGridViewTextBoxColumn.FalseValue = "0"
+        Me.LocaleDataGridViewTextBoxColumn.FalseValue = "False"
         resources.ApplyResources(Me.LocaleDataGridViewTextBoxColumn, "LocaleDataGridViewTextBoxColumn")
         Me.LocaleDataGridViewTextBoxColumn.Name = "LocaleDataGridViewTextBoxColumn"
         Me.LocaleDataGridViewTextBoxColumn.Resizable = System.Windows.Forms.DataGridViewTriState.[True]

@@ -2,7 +2,7 @@ Public Class Liste_Cnx
     Private RM As New Resources.ResourceManager("ui_multilangue", System.Reflection.Assembly.GetExecutingAssembly)
     Dim CultureEN As New System.Globalization.CultureInfo("en-US")
     Dim CultureFR As New System.Globalization.CultureInfo("fr-FR")
-    Dim CultureGER As New System.Globalization.CultureInfo("de-DE")
+    Dim CultureESP As New System.Globalization.CultureInfo("es-ES")
     ''' <summary>
     ''' Msg(10) has eleven slots, 0 to 10. Traduction fills them from resource keys Msg0 to Msg10.
     ''' </summary>
@@ -16,24 +16,24 @@ Public Class Liste_Cnx
     Private Sub Quitter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Quitter.Click
         ' This discards every Carte edit since the last AcceptChanges, which is the one at load or
         ' the last save or delete.
-        Con.DS_F1.Carte.RejectChanges()
+        My.Forms.Form1.DS_F1.Carte.RejectChanges()
         Me.Dispose()
     End Sub
 
     Private Sub Liste_Cnx_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim Langue_Courante As String
-        Langue_Courante = Con.Langue
+        Langue_Courante = My.Forms.Form1.Langue
 
         Select Case Langue_Courante
-            Case "1"
+            Case "fr"
                 System.Threading.Thread.CurrentThread.CurrentUICulture = CultureFR
-            Case "2"
+            Case "en"
                 System.Threading.Thread.CurrentThread.CurrentUICulture = CultureEN
-            Case "3"
-                System.Threading.Thread.CurrentThread.CurrentUICulture = CultureGER
+            Case "es"
+                System.Threading.Thread.CurrentThread.CurrentUICulture = CultureESP
             Case Else
-                ' Any Con.Langue value other than "1", "2" or "3" falls back to English.
+                ' Any Form1.langue value other than "fr", "en" or "es" falls back to English.
                 System.Threading.Thread.CurrentThread.CurrentUICulture = CultureEN
         End Select
 
@@ -42,14 +42,14 @@ Public Class Liste_Cnx
         Call Traduction()
         ' This sets the baseline that Quitter's RejectChanges returns to, so closing only undoes
         ' edits made in this window.
-        Con.DS_F1.Carte.AcceptChanges()
-        ' This rebinds the grid from the designer's Dataset1 to Con's view, so edits land in
-        ' Con.DS_F1.
-        Me.DataGridView1.DataSource = Con.DV_Carte_Liste
-        ' The "Titre" value of each row must match an ID_Config in DV_Config_Titre, or the grid
-        ' raises DataError.
-        Me.IdConfigDataGridViewTextBoxColumn.DataPropertyName = "Titre"
-        Me.IdConfigDataGridViewTextBoxColumn.DataSource = Con.DV_Config_Titre
+        My.Forms.Form1.DS_F1.Carte.AcceptChanges()
+        ' The "Id_Config" value of each row must match an ID_Config in DV_Config_Titre, or the grid
+        ' raises DataError. Set before the rebind below: Mono binds a column only when the grid binds.
+        Me.IdConfigDataGridViewTextBoxColumn.DataPropertyName = "Id_Config"
+        ' This rebinds the grid from the designer's Dataset1 to Form1's view, so edits land in
+        ' Form1.DS_F1.
+        Me.DataGridView1.DataSource = My.Forms.Form1.DV_Carte_Liste
+        Me.IdConfigDataGridViewTextBoxColumn.DataSource = My.Forms.Form1.DV_Config_Titre
         Me.IdConfigDataGridViewTextBoxColumn.ValueMember = "ID_Config"
 
 
@@ -85,8 +85,8 @@ Public Class Liste_Cnx
     Private Sub EnregistrerCnx(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Enregistrer.Click
         Enregistrer.Enabled = False
         ' This commits the edits so that a later Quitter cannot revert what was just written.
-        Con.DS_F1.Carte.AcceptChanges()
-        Con.DS_F1.WriteXml(Con.fichier_config)
+        My.Forms.Form1.DS_F1.Carte.AcceptChanges()
+        My.Forms.Form1.DS_F1.WriteXml(My.Forms.Form1.fichier_config)
     End Sub
 
     Private Sub Supprimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Supprimer.Click
@@ -97,18 +97,36 @@ Public Class Liste_Cnx
             Name_Carte_Sup = DataGridView1.CurrentRow.Cells("NumserieDataGridViewTextBoxColumn").Value.ToString
 
             If System.Windows.Forms.MessageBox.Show(Msg(6) & Name_Carte_Sup, Msg(7), MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
-                Dim row As DataRow = Con.DS_F1.Carte.FindByNumserie(Name_Carte_Sup)
+                Dim row As DataRow = My.Forms.Form1.DS_F1.Carte.FindBycarte(Name_Carte_Sup)
                 row.Delete()
                 ' This also commits and saves any other pending Carte edits, and the deletion can
                 ' no longer be undone by Quitter.
-                Con.DS_F1.Carte.AcceptChanges()
+                My.Forms.Form1.DS_F1.Carte.AcceptChanges()
 
                 'Sauvegarde du fichier de configuration
-                Con.DS_F1.WriteXml(Con.fichier_config)
+                My.Forms.Form1.DS_F1.WriteXml(My.Forms.Form1.fichier_config)
 
                 'MAJ Liste des cartes 
-                Con.Liste_CartesToolStripMenuItem.DropDownItems.RemoveByKey(Name_Carte_Sup)
+                My.Forms.Form1.ConnexionToolStripMenuItem.DropDownItems.RemoveByKey(Name_Carte_Sup)
             End If
+        End If
+    End Sub
+
+    Private Sub Nouveau_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' The serial number column is read-only in the grid, so the new card's key is asked for here.
+        Dim Name_Carte_New As String = InputBox(NumserieDataGridViewTextBoxColumn.HeaderText, Créer.Text)
+
+        If My.Forms.Form1.DS_F1.Carte.FindBycarte(Name_Carte_New) IsNot Nothing Then
+            MsgBox(Msg(10))
+        ElseIf Name_Carte_New <> String.Empty Then
+            ' A new card is local and uses the first listed configuration.
+            My.Forms.Form1.DS_F1.Carte.AddCarteRow(Name_Carte_New, My.Forms.Form1.DV_Config_Titre(0)("Id_Config"), True, True, String.Empty, String.Empty, String.Empty)
+            ' Saved at once, as a deletion is, so Quitter cannot drop a card that has a menu item.
+            My.Forms.Form1.DS_F1.Carte.AcceptChanges()
+            My.Forms.Form1.DS_F1.WriteXml(My.Forms.Form1.fichier_config)
+
+            'MAJ Liste des cartes 
+            My.Forms.Form1.ConnexionToolStripMenuItem.DropDownItems.Add(Name_Carte_New, Nothing, AddressOf My.Forms.Form1.Connexion_Click).Name = Name_Carte_New
         End If
     End Sub
 

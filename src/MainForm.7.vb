@@ -4,14 +4,11 @@ Imports System.Configuration
 Partial Public Class MainForm
     Inherits Form
 
-    Private WithEvents PhidgetManager As Manager
-    Private WithEvents PhidgetError As Phidgets.PhidgetException
-
     ''' <summary>
     ''' Always reads True. The setter discards the value, so the DefaultValue False is never seen
     ''' through this property.
     ''' </summary>
-    <Configuration.ConfigurationProperty("jitDebugging", DefaultValue:=False)> _
+    <System.Configuration.ConfigurationProperty("jitDebugging", DefaultValue:=False)> _
     Public Property JitDebugging() As Boolean
         Get
             Return True
@@ -133,7 +130,7 @@ Partial Public Class MainForm
         numero_porte = 0
         Dim sortie_main As DoorChannel
         Dim une_porte As New Door(CBool(StringTable.GetString(-252683740)), numero_porte.ToString)
-        CheckBoxOne.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252678734), une_porte, StringTable.GetString(-252677391)))
+        testOutput1CheckBox.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252678734), une_porte, StringTable.GetString(-252677391)))
 
         numero_ancrage = 0
         ' Each channel is built with numero_porte, and doors are appended in the order 0, 1, 2 and
@@ -141,17 +138,17 @@ Partial Public Class MainForm
         sortie_main = New DoorChannel(StringTable.GetString(-252675911) & numero_porte.ToString & StringTable.GetString(-252675958) & numero_ancrage.ToString, False, numero_porte)
 
         une_porte.Channels.Add(sortie_main)
-        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), CheckBoxThree, StringTable.GetString(-252678734)))
+        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), inputCheckBox1, StringTable.GetString(-252678734)))
         sortie_main.StateHandler = AddressOf OnPorteStateChanged
         numero_ancrage = 1
         sortie_main = New DoorChannel(StringTable.GetString(-252675911) & numero_porte.ToString & StringTable.GetString(-252675958) & numero_ancrage.ToString, False, numero_porte)
-        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), Label152, StringTable.GetString(-252675863)))
+        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), digitalInput7Label, StringTable.GetString(-252675863)))
         sortie_main.StateHandler = AddressOf OnPorteStateChanged 'cette propriété doit etre mise avant l'ajout dans la liste pour que le handle soit déclanché
         une_porte.Channels.Add(sortie_main)
 
         numero_ancrage = 2
         sortie_main = New DoorChannel(StringTable.GetString(-252675911) & numero_porte.ToString & StringTable.GetString(-252675958) & numero_ancrage.ToString, False, numero_porte)
-        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), CheckBoxFive, StringTable.GetString(-252678734)))
+        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), inputCheckBox3, StringTable.GetString(-252678734)))
         sortie_main.StateHandler = AddressOf OnPorteStateChanged
         une_porte.Channels.Add(sortie_main)
 
@@ -168,7 +165,7 @@ Partial Public Class MainForm
         une_porte = New Door(CBool(StringTable.GetString(-252683740)), numero_porte.ToString)
         numero_ancrage = 0
         sortie_main = New DoorChannel(StringTable.GetString(-252675911) & numero_porte.ToString & StringTable.GetString(-252675958) & numero_ancrage.ToString, False, numero_porte)
-        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), CheckBoxSix, StringTable.GetString(-252678734)))
+        sortie_main.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252675937), inputCheckBox4, StringTable.GetString(-252678734)))
         sortie_main.StateHandler = AddressOf OnPorteStateChanged
         une_porte.Channels.Add(sortie_main)
         une_porte.PortType = StringTable.GetString(-252675994)
@@ -194,7 +191,7 @@ Partial Public Class MainForm
             LPortes.Add(une_porte)
             OnPorteStateChanged(une_porte, e)
         Next
-        CheckBoxTwo.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252678734), LPortes(20), StringTable.GetString(-252677391)))
+        testOutput2CheckBox.DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252678734), LPortes(20), StringTable.GetString(-252677391)))
     End Sub
 
     Public Function ByteArrayToString(ByVal arrInput() As Byte) As String
@@ -216,40 +213,40 @@ Partial Public Class MainForm
     Private Sub SaveMailConfig()
         ' The first read that throws skips the reads after it, leaving those fields unassigned.
         Try
-            Adresse_mail_Exp = MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.FindByNom(StringTable.GetString(-252683504)).AC_Valeur.ToString
-            Adresse_mail_Dest = MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.FindByNom(StringTable.GetString(-252683415)).AC_Valeur.ToString
-            Serveur_smtp = MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.FindByNom(StringTable.GetString(-252683455)).AC_Valeur.ToString
+            Adresse_mail_Exp = My.Forms.Form1.DS_F1.AppliConfig.FindByAC_Nom(StringTable.GetString(-252683504)).AC_Valeur.ToString
+            Adresse_mail_Dest = My.Forms.Form1.DS_F1.AppliConfig.FindByAC_Nom(StringTable.GetString(-252683415)).AC_Valeur.ToString
+            Serveur_smtp = My.Forms.Form1.DS_F1.AppliConfig.FindByAC_Nom(StringTable.GetString(-252683455)).AC_Valeur.ToString
             ' Val keeps the leading number and it is stored as text: "12abc" becomes "12", and
             ' non-numeric text becomes "0".
-            Taille_log = Val(MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.FindByNom(StringTable.GetString(-252683434)).AC_Valeur.ToString)
-            Envoi_mail_Ok = Val(MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.FindByNom(StringTable.GetString(-252683355)).AC_Valeur.ToString)
+            Taille_log = Val(My.Forms.Form1.DS_F1.AppliConfig.FindByAC_Nom(StringTable.GetString(-252683434)).AC_Valeur.ToString)
+            Envoi_mail_Ok = (My.Forms.Form1.DS_F1.AppliConfig.FindByAC_Nom(StringTable.GetString(-252683355)).AC_Valeur.ToString)
         Catch ex As Exception
             ' Unassigned fields are Nothing, and VB's = treats Nothing as equal to String.Empty,
             ' so each of them gets a default row below.
             If Adresse_mail_Exp = String.Empty Then
-                MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.Rows.Add(StringTable.GetString(-252683504), StringTable.GetString(-252683295))
+                My.Forms.Form1.DS_F1.AppliConfig.Rows.Add(StringTable.GetString(-252683504), StringTable.GetString(-252683295))
             End If
 
             If Adresse_mail_Dest = String.Empty Then
-                MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.Rows.Add(StringTable.GetString(-252683415), StringTable.GetString(-252683275))
+                My.Forms.Form1.DS_F1.AppliConfig.Rows.Add(StringTable.GetString(-252683415), StringTable.GetString(-252683275))
             End If
 
             If Serveur_smtp = String.Empty Then
-                MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.Rows.Add(StringTable.GetString(-252683455), StringTable.GetString(-252683318))
+                My.Forms.Form1.DS_F1.AppliConfig.Rows.Add(StringTable.GetString(-252683455), StringTable.GetString(-252683318))
             End If
 
             If Taille_log = String.Empty Then
-                MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.Rows.Add(StringTable.GetString(-252683434), StringTable.GetString(-252683304))
+                My.Forms.Form1.DS_F1.AppliConfig.Rows.Add(StringTable.GetString(-252683434), StringTable.GetString(-252683304))
             End If
 
             If Envoi_mail_Ok = String.Empty Then
-                MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.Rows.Add(StringTable.GetString(-252683355), StringTable.GetString(-252683740))
+                My.Forms.Form1.DS_F1.AppliConfig.Rows.Add(StringTable.GetString(-252683355), StringTable.GetString(-252683740))
             End If
 
             ' AcceptChanges marks the added rows unchanged before the dataset is written to
             ' fichier_config.
-            MyInstanceProvider.Forms.ConfigForm.DS_F1.Parametres.AcceptChanges()
-            MyInstanceProvider.Forms.ConfigForm.DS_F1.WriteXml(fichier_config)
+            My.Forms.Form1.DS_F1.AppliConfig.AcceptChanges()
+            My.Forms.Form1.DS_F1.WriteXml(fichier_config)
         End Try
     End Sub
 
@@ -263,13 +260,13 @@ Partial Public Class MainForm
         Dim cpt As Short
 
         filtre = StringTable.GetString(-252678445) & Config_selectionnee & StringTable.GetString(-252678858)
-        ' DataView18's Table and Sort are set only here. charge_config_EL reuses them and changes
+        ' dataView1's Table and Sort are set only here. charge_config_EL reuses them and changes
         ' just the filter, so this method must run first.
-        DataView18.Table = MyInstanceProvider.Forms.ConfigForm.DS_F1.Configuration
-        DataView18.RowFilter = filtre
-        DataView18.Sort = StringTable.GetString(-252675904)
+        dataView1.Table = My.Forms.Form1.DS_F1.Config
+        dataView1.RowFilter = filtre
+        dataView1.Sort = StringTable.GetString(-252675904)
         ' CurrentRows leaves deleted rows out of the count and the indexing below.
-        DataView18.RowStateFilter = DataViewRowState.CurrentRows
+        dataView1.RowStateFilter = DataViewRowState.CurrentRows
         '##### cache tout en attendant de savoir quelles entrées sont actives
         For cpt = 0 To 7
             T_EA_txt(cpt).Hide()
@@ -285,33 +282,33 @@ Partial Public Class MainForm
         ' Per-sensor arrays are indexed by row position in the sorted view, while T_EA_txt is
         ' indexed by the port read from the row, so the two need not match. Only slots 0 to 7 are
         ' hidden above.
-        For cpt = cpt_c To DataView18.Count - 1
-            l_port = DataView18(cpt)(StringTable.GetString(-252675881))
-            T_EA_actif(cpt) = DataView18(cpt)(StringTable.GetString(-252678761))
-            T_EA_log(cpt) = DataView18(cpt)(StringTable.GetString(-252674270))
-            leslignes_config(cpt) = DataView18(cpt).Row   'tient compte du filtrage
+        For cpt = cpt_c To dataView1.Count - 1
+            l_port = dataView1(cpt)(StringTable.GetString(-252675881))
+            T_EA_actif(cpt) = dataView1(cpt)(StringTable.GetString(-252678761))
+            T_EA_log(cpt) = dataView1(cpt)(StringTable.GetString(-252674270))
+            leslignes_config(cpt) = dataView1(cpt).Row   'tient compte du filtrage
             T_EA_txt(Val(l_port)).DataBindings.Clear()
-            T_EA_txt(Val(l_port)).DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252690269), DataView18(cpt), StringTable.GetString(-252674264))) 'autocreation de l'étiquette des champs
+            T_EA_txt(Val(l_port)).DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252690269), dataView1(cpt), StringTable.GetString(-252674264))) 'autocreation de l'étiquette des champs
             ' The row value is converted to Short on assignment. Fractions round to the nearest
             ' even value (2.5 becomes 2), and values outside -32768 to 32767 throw
             ' OverflowException.
-            T_EA_décalage(cpt) = DataView18(cpt)(StringTable.GetString(-252688663)) 'décalage
-            Sensibilité(cpt) = DataView18(cpt)(StringTable.GetString(-252688691))
+            T_EA_décalage(cpt) = dataView1(cpt)(StringTable.GetString(-252688663)) 'décalage
+            Sensibilité(cpt) = dataView1(cpt)(StringTable.GetString(-252688691))
             ' In simulation the board is not touched, and the sensitivity is only kept in
             ' Sensibilité.
             If Not simulation Then
                 Board.sensors(cpt).Sensitivity = Sensibilité(cpt)
             End If
             '### on cherche d1 et d2
-            id_capteur_string = DataView18(cpt)(StringTable.GetString(-252690168)) 'id capteur
+            id_capteur_string = dataView1(cpt)(StringTable.GetString(-252690168)) 'id capteur
             ' Defaults when no Capteur row has this id: d1 becomes 1, d2 becomes 0, and the unit
             ' label keeps its previous text.
             AnalogInputMinValues(cpt) = 1
             AnalogInputBiases(cpt) = 0
-            For Each capteur_recherche In MyInstanceProvider.Forms.ConfigForm.DS_F1.Capteur
-                If capteur_recherche.Id_Capteur = id_capteur_string Then
-                    AnalogInputMinValues(cpt) = Val(capteur_recherche.d1)
-                    AnalogInputBiases(cpt) = Val(capteur_recherche.d2)
+            For Each capteur_recherche In My.Forms.Form1.DS_F1.Capteur
+                If capteur_recherche.Capteur = id_capteur_string Then
+                    AnalogInputMinValues(cpt) = Val(capteur_recherche.Coeff_a)
+                    AnalogInputBiases(cpt) = Val(capteur_recherche.Coeff_b)
                     AnalogInputUnitLabels(cpt).Text = capteur_recherche.Unite_abrege
                     Exit For
                 End If
@@ -338,36 +335,36 @@ Partial Public Class MainForm
         Dim id_capteur_string As String
         filtre_EL = StringTable.GetString(-252678895) & Config_selectionnee & StringTable.GetString(-252678858)
         ' Only the filter changes here; Table and Sort come from charge_config_EA.
-        DataView18.RowFilter = filtre_EL
+        dataView1.RowFilter = filtre_EL
         For cpt = 0 To 7
             T_EL_txt(cpt).Hide()
             DigitalInputLabels(cpt).Hide()
             T_EL_valeur_CPT(cpt).Hide()
         Next
         cpt = 0
-        For cpt = cpt_c To DataView18.Count - 1
-            l_port = DataView18(cpt)(StringTable.GetString(-252675881))
+        For cpt = cpt_c To dataView1.Count - 1
+            l_port = dataView1(cpt)(StringTable.GetString(-252675881))
             'la ligne de la dataview qui sera utilisée par l'étiquette en écriture
-            leslignes_config(cpt) = DataView18(cpt).Row
-            T_EL_actif(cpt) = DataView18(cpt)(StringTable.GetString(-252678761))
-            T_EL_log(cpt) = DataView18(cpt)(StringTable.GetString(-252674270))
-            DigitalInputNames(cpt) = DataView18(cpt)(StringTable.GetString(-252689117)) 'NO normally open
+            leslignes_config(cpt) = dataView1(cpt).Row
+            T_EL_actif(cpt) = dataView1(cpt)(StringTable.GetString(-252678761))
+            T_EL_log(cpt) = dataView1(cpt)(StringTable.GetString(-252674270))
+            DigitalInputNames(cpt) = dataView1(cpt)(StringTable.GetString(-252689117)) 'NO normally open
             ' Val returns a Double, which is converted to Short on assignment, and non-numeric
             ' text gives 0.
-            T_EL_predivise(cpt) = Val(DataView18(cpt)(StringTable.GetString(-252689112))) 'diviseur
+            T_EL_predivise(cpt) = Val(dataView1(cpt)(StringTable.GetString(-252689112))) 'diviseur
             T_EL_txt(Val(l_port)).DataBindings.Clear()
-            T_EL_txt(Val(l_port)).DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252690269), DataView18(cpt), StringTable.GetString(-252674264)))
+            T_EL_txt(Val(l_port)).DataBindings.Add(New System.Windows.Forms.Binding(StringTable.GetString(-252690269), dataView1(cpt), StringTable.GetString(-252674264)))
 
             '### on cherche d1 et d2
-            id_capteur_string = DataView18(cpt)(StringTable.GetString(-252690168)) 'id capteur
+            id_capteur_string = dataView1(cpt)(StringTable.GetString(-252690168)) 'id capteur
             ' Without a matching Capteur row, d1 is 1, d2 is 0 and the type is empty.
             DigitalInputMinValues(cpt) = 1
             DigitalInputMaxValues(cpt) = 0
             T_EL_Type_capt(cpt) = String.Empty
-            For Each capteur_recherche In MyInstanceProvider.Forms.ConfigForm.DS_F1.Capteur
-                If capteur_recherche.Id_Capteur = id_capteur_string Then
-                    DigitalInputMinValues(cpt) = Val(capteur_recherche.d1)
-                    DigitalInputMaxValues(cpt) = Val(capteur_recherche.d2)
+            For Each capteur_recherche In My.Forms.Form1.DS_F1.Capteur
+                If capteur_recherche.Capteur = id_capteur_string Then
+                    DigitalInputMinValues(cpt) = Val(capteur_recherche.Coeff_a)
+                    DigitalInputMaxValues(cpt) = Val(capteur_recherche.Coeff_b)
                     T_EL_Type_capt(cpt) = capteur_recherche.Type_capteur
                     Exit For
                 End If

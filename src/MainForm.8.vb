@@ -6,8 +6,8 @@ Partial Public Class MainForm
 
         ' Config_selectionnee is placed inside a quoted filter literal, so it must not contain
         ' a single quote.
-        s_f1 = "Id_EquipementSortie='" & Config_selectionnee & "'"
-        Me.DataView18.RowFilter = s_f1
+        s_f1 = "Type='Digital_Output' AND Id_Config='" & Config_selectionnee & "'"
+        Me.dataView1.RowFilter = s_f1
 
 
         For i1 As Short = 0 To 7
@@ -22,29 +22,29 @@ Partial Public Class MainForm
         For index = 0 To 7
             ' Column 3 gives the screen slot for this output, so the title label and button
             ' are indexed by j while every other array uses the row position index.
-            j = Me.DataView18(index)(3)
-            leslignes_config(index) = Me.DataView18(index).Row
-            Me.T_SL_actif(index) = Me.DataView18(index)(4)
+            j = Me.dataView1(index)(3)
+            leslignes_config(index) = Me.dataView1(index).Row
+            Me.T_SL_actif(index) = Me.dataView1(index)(4)
 
-            Me.T_SL_log(index) = Me.DataView18(index)(6)
-            Me.RelayOutputNames(index) = Me.DataView18(index)(9)
+            Me.T_SL_log(index) = Me.dataView1(index)(6)
+            Me.RelayOutputNames(index) = Me.dataView1(index)(9)
 
             Me.T_SL_txt(Val(j)).DataBindings.Clear()
-            Me.T_SL_txt(Val(j)).DataBindings.Add(New Binding("Text", Me.DataView18(index), "REV_TitreSortie"))
+            Me.T_SL_txt(Val(j)).DataBindings.Add(New Binding("Text", Me.dataView1(index), "Libelle"))
 
             Dim c As String
-            c = Me.DataView18(index)("Id_Capteur")
-            ' These defaults stay in place when no sensor row matches Id_Capteur.
+            c = Me.dataView1(index)("Capteur")
+            ' These defaults stay in place when no sensor row matches Capteur.
             Me.RelayOutputMinValues(index) = 1
             Me.RelayOutputMaxValues(index) = 0
             Me.T_SL_Type_capt(index) = String.Empty
 
             Dim unCapteurRow As Dataset1.CapteurRow
             ' The first matching sensor row wins.
-            For Each unCapteurRow In MyInstanceProvider.Forms.Donnees.DS_F1.Capteur ' lignes de la table capteur
-                If unCapteurRow.Id_Capteur = c Then
-                    Me.RelayOutputMinValues(index) = Val(unCapteurRow.d1)
-                    Me.RelayOutputMaxValues(index) = Val(unCapteurRow.d2)
+            For Each unCapteurRow In My.Forms.Form1.DS_F1.Capteur ' lignes de la table capteur
+                If unCapteurRow.Capteur = c Then
+                    Me.RelayOutputMinValues(index) = Val(unCapteurRow.Coeff_a)
+                    Me.RelayOutputMaxValues(index) = Val(unCapteurRow.Coeff_b)
                     Me.T_SL_Type_capt(index) = unCapteurRow.Type_capteur
                     Exit For
                 End If
@@ -67,10 +67,10 @@ Partial Public Class MainForm
                 Catch ex As Exception
                 End Try
                 ' And binds tighter than Or, so this is true when the checkbox state is the
-                ' opposite of the channel's name ("ON" unchecked or "OFF" checked). The
+                ' opposite of the channel's name ("NO" unchecked or "NF" checked). The
                 ' channel is then shown as inactive with text 17; otherwise it is shown as
                 ' active with text 18.
-                If Me.T_SL_valeur_B(index).Checked = "False" And Me.RelayOutputNames(index) = "ON" Or Me.T_SL_valeur_B(index).Checked = "True" And Me.RelayOutputNames(index) = "OFF" Then
+                If Me.T_SL_valeur_B(index).Checked = "False" And Me.RelayOutputNames(index) = "NO" Or Me.T_SL_valeur_B(index).Checked = "True" And Me.RelayOutputNames(index) = "NF" Then
                     Me.RelayOutputLabels(index).Hide()
                     Me.T_SL_valeur_CAL(index).Text = MessageBoxTexts(17)
                 Else
@@ -84,132 +84,149 @@ Partial Public Class MainForm
         Next index
     End Sub
 
+    ' True when Form1 opens the board over the network, False for a local board.
+    Public Com_local As Boolean
+
+    Public ReadOnly Property Menu_fenetres() As ToolStripMenuItem
+        Get
+            Return Me.fileMenuItem
+        End Get
+    End Property
+
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        For i As Short = 0 To 50
+            Me.MessageBoxTexts(i) = Me._resourceManager.GetString("MBT" & i, Me._uiCulture)
+        Next i
+        Me.InitializeControls()
+        Me.SaveMailConfig()
+    End Sub
+
     Private Sub InitializeControls()
         Dim j As Short = 0
         Dim i As Short
 
         Me.la1018_reseau = False
 
-        Me.T_EA_txt(0) = Me.EA0
-        Me.T_EA_txt(1) = Me.Label25
-        Me.T_EA_txt(2) = Me.EA4
-        Me.T_EA_txt(3) = Me.Label21
-        Me.T_EA_txt(4) = Me.Label22
-        Me.T_EA_txt(5) = Me.Label23
-        Me.T_EA_txt(6) = Me.Label24
-        Me.T_EA_txt(7) = Me.Label272
+        Me.T_EA_txt(0) = Me.analogInput0TextLabel
+        Me.T_EA_txt(1) = Me.analogInput1TextLabel
+        Me.T_EA_txt(2) = Me.analogInput2TextLabel
+        Me.T_EA_txt(3) = Me.analogInput3TextLabel
+        Me.T_EA_txt(4) = Me.analogInput4TextLabel
+        Me.T_EA_txt(5) = Me.analogInput5TextLabel
+        Me.T_EA_txt(6) = Me.analogInput6TextLabel
+        Me.T_EA_txt(7) = Me.analogInput7TextLabel
 
 
-        Me.AnalogInputLabels(0) = Me.EA0_valeur_C
-        Me.AnalogInputLabels(1) = Me.Label7
-        Me.AnalogInputLabels(2) = Me.Label8
-        Me.AnalogInputLabels(3) = Me.Label9
-        Me.AnalogInputLabels(4) = Me.Label10
-        Me.AnalogInputLabels(5) = Me.Label112
-        Me.AnalogInputLabels(6) = Me.Label122
-        Me.AnalogInputLabels(7) = Me.Label13
+        Me.AnalogInputLabels(0) = Me.analogInput0Label
+        Me.AnalogInputLabels(1) = Me.analogInput1Label
+        Me.AnalogInputLabels(2) = Me.analogInput2Label
+        Me.AnalogInputLabels(3) = Me.analogInput3Label
+        Me.AnalogInputLabels(4) = Me.analogInput4Label
+        Me.AnalogInputLabels(5) = Me.analogInput5Label
+        Me.AnalogInputLabels(6) = Me.analogInput6Label
+        Me.AnalogInputLabels(7) = Me.analogInput7Label
 
-        Me.T_EA_valeur_B(0) = Me.Label53
-        Me.T_EA_valeur_B(1) = Me.EA1_valeur_B
-        Me.T_EA_valeur_B(2) = Me.EA4_valeur_B
-        Me.T_EA_valeur_B(3) = Me.Label56
-        Me.T_EA_valeur_B(4) = Me.Label572
-        Me.T_EA_valeur_B(5) = Me.Label582
-        Me.T_EA_valeur_B(6) = Me.EA2_valeur_B
-        Me.T_EA_valeur_B(7) = Me.Label602
+        Me.T_EA_valeur_B(0) = Me.label15
+        Me.T_EA_valeur_B(1) = Me.label16
+        Me.T_EA_valeur_B(2) = Me.label17
+        Me.T_EA_valeur_B(3) = Me.label18
+        Me.T_EA_valeur_B(4) = Me.label19
+        Me.T_EA_valeur_B(5) = Me.label20
+        Me.T_EA_valeur_B(6) = Me.label21
+        Me.T_EA_valeur_B(7) = Me.label22
 
-        Me.AnalogInputUnitLabels(0) = Me.LabelTwentyTwo
-        Me.AnalogInputUnitLabels(1) = Me.LabelTwentyOne
-        Me.AnalogInputUnitLabels(2) = Me.LabelTwenty
-        Me.AnalogInputUnitLabels(3) = Me.EA5_UA
-        Me.AnalogInputUnitLabels(4) = Me.LabelEighteen
-        Me.AnalogInputUnitLabels(5) = Me.LabelSeventeen
-        Me.AnalogInputUnitLabels(6) = Me.EA2_UA
-        Me.AnalogInputUnitLabels(7) = Me.LabelFifteen
+        Me.AnalogInputUnitLabels(0) = Me.analogUnit0Label
+        Me.AnalogInputUnitLabels(1) = Me.analogUnit1Label
+        Me.AnalogInputUnitLabels(2) = Me.analogUnit2Label
+        Me.AnalogInputUnitLabels(3) = Me.analogUnit3Label
+        Me.AnalogInputUnitLabels(4) = Me.analogUnit4Label
+        Me.AnalogInputUnitLabels(5) = Me.analogUnit5Label
+        Me.AnalogInputUnitLabels(6) = Me.analogUnit6Label
+        Me.AnalogInputUnitLabels(7) = Me.analogUnit7Label
 
         '------EL
-        Me.T_EL_txt(0) = Me.Label07
-        Me.T_EL_txt(1) = Me.Label08
-        Me.T_EL_txt(2) = Me.E4_txt
-        Me.T_EL_txt(3) = Me.Label12
-        Me.T_EL_txt(4) = Me.Label11
-        Me.T_EL_txt(5) = Me.E7_txt
-        Me.T_EL_txt(6) = Me.Label09
-        Me.T_EL_txt(7) = Me.Label06
+        Me.T_EL_txt(0) = Me.digitalInput0TextLabel
+        Me.T_EL_txt(1) = Me.digitalInput1TextLabel
+        Me.T_EL_txt(2) = Me.digitalInput2TextLabel
+        Me.T_EL_txt(3) = Me.digitalInput3TextLabel
+        Me.T_EL_txt(4) = Me.digitalInput4TextLabel
+        Me.T_EL_txt(5) = Me.digitalInput5TextLabel
+        Me.T_EL_txt(6) = Me.digitalInput6TextLabel
+        Me.T_EL_txt(7) = Me.digitalInput7TextLabel
 
-        Me.DigitalInputLabels(0) = Me.Label212
-        Me.DigitalInputLabels(1) = Me.E1_Valeur_C
-        Me.DigitalInputLabels(2) = Me.Label19
-        Me.DigitalInputLabels(3) = Me.Label18
-        Me.DigitalInputLabels(4) = Me.Label17
-        Me.DigitalInputLabels(5) = Me.Label16
-        Me.DigitalInputLabels(6) = Me.Label222
-        Me.DigitalInputLabels(7) = Me.Label152
+        Me.DigitalInputLabels(0) = Me.digitalInput0Label
+        Me.DigitalInputLabels(1) = Me.digitalInput1Label
+        Me.DigitalInputLabels(2) = Me.digitalInput2Label
+        Me.DigitalInputLabels(3) = Me.digitalInput3Label
+        Me.DigitalInputLabels(4) = Me.digitalInput4Label
+        Me.DigitalInputLabels(5) = Me.digitalInput5Label
+        Me.DigitalInputLabels(6) = Me.digitalInput6Label
+        Me.DigitalInputLabels(7) = Me.digitalInput7Label
 
-        Me.T_EL_valeur_B(0) = Me.Label31
-        Me.T_EL_valeur_B(1) = Me.Label302
-        Me.T_EL_valeur_B(2) = Me.Label29
-        Me.T_EL_valeur_B(3) = Me.Label28
-        Me.T_EL_valeur_B(4) = Me.Label27
-        Me.T_EL_valeur_B(5) = Me.Label26
-        Me.T_EL_valeur_B(6) = Me.Label252
-        Me.T_EL_valeur_B(7) = Me.E3_valeur_B
+        Me.T_EL_valeur_B(0) = Me.label39
+        Me.T_EL_valeur_B(1) = Me.label38
+        Me.T_EL_valeur_B(2) = Me.label37
+        Me.T_EL_valeur_B(3) = Me.label36
+        Me.T_EL_valeur_B(4) = Me.label35
+        Me.T_EL_valeur_B(5) = Me.label34
+        Me.T_EL_valeur_B(6) = Me.label33
+        Me.T_EL_valeur_B(7) = Me.label32
 
-        Me.T_EL_valeur_CPT(0) = Me.Label472
-        Me.T_EL_valeur_CPT(1) = Me.Label382
-        Me.T_EL_valeur_CPT(2) = Me.Label37
-        Me.T_EL_valeur_CPT(3) = Me.E5_valeur_CPT
-        Me.T_EL_valeur_CPT(4) = Me.E6_valeur_CPT
-        Me.T_EL_valeur_CPT(5) = Me.Label34
-        Me.T_EL_valeur_CPT(6) = Me.Label33
-        Me.T_EL_valeur_CPT(7) = Me.Label32
+        Me.T_EL_valeur_CPT(0) = Me.digitalInput0CounterLabel
+        Me.T_EL_valeur_CPT(1) = Me.label46
+        Me.T_EL_valeur_CPT(2) = Me.label45
+        Me.T_EL_valeur_CPT(3) = Me.label44
+        Me.T_EL_valeur_CPT(4) = Me.label43
+        Me.T_EL_valeur_CPT(5) = Me.label42
+        Me.T_EL_valeur_CPT(6) = Me.label41
+        Me.T_EL_valeur_CPT(7) = Me.label40
 
-        Me.T_EL_valeur_CAL(0) = Me.Label43
-        Me.T_EL_valeur_CAL(1) = Me.Label44
-        Me.T_EL_valeur_CAL(2) = Me.Label45
-        Me.T_EL_valeur_CAL(3) = Me.Label46
-        Me.T_EL_valeur_CAL(4) = Me.Label47
-        Me.T_EL_valeur_CAL(5) = Me.Label48
-        Me.T_EL_valeur_CAL(6) = Me.Label49
-        Me.T_EL_valeur_CAL(7) = Me.Label50
+        Me.T_EL_valeur_CAL(0) = Me.label51
+        Me.T_EL_valeur_CAL(1) = Me.label52
+        Me.T_EL_valeur_CAL(2) = Me.label53
+        Me.T_EL_valeur_CAL(3) = Me.label54
+        Me.T_EL_valeur_CAL(4) = Me.label55
+        Me.T_EL_valeur_CAL(5) = Me.label56
+        Me.T_EL_valeur_CAL(6) = Me.label57
+        Me.T_EL_valeur_CAL(7) = Me.label58
 
         '------SL
 
-        Me.RelayOutputButtons(0) = Me.ButtonOne
-        Me.RelayOutputButtons(1) = Me.ButtonTwo
-        Me.RelayOutputButtons(2) = Me.ButtonThree
-        Me.RelayOutputButtons(3) = Me.ButtonFour
-        Me.RelayOutputButtons(4) = Me.ButtonFive
-        Me.RelayOutputButtons(5) = Me.ButtonSeven
-        Me.RelayOutputButtons(6) = Me.ButtonEight
-        Me.RelayOutputButtons(7) = Me.ButtonSix
+        Me.RelayOutputButtons(0) = Me.relayOutput0Button
+        Me.RelayOutputButtons(1) = Me.relayOutput1Button
+        Me.RelayOutputButtons(2) = Me.relayOutput2Button
+        Me.RelayOutputButtons(3) = Me.relayOutput3Button
+        Me.RelayOutputButtons(4) = Me.relayOutput4Button
+        Me.RelayOutputButtons(5) = Me.relayOutput5Button
+        Me.RelayOutputButtons(6) = Me.relayOutput6Button
+        Me.RelayOutputButtons(7) = Me.relayOutput7Button
 
-        Me.T_SL_cons(0) = Me.LabelTen
-        Me.T_SL_cons(1) = Me.LabelNine
-        Me.T_SL_cons(2) = Me.LabelEight
-        Me.T_SL_cons(3) = Me.LabelSeven
-        Me.T_SL_cons(4) = Me.LabelSix
-        Me.T_SL_cons(5) = Me.LabelFive
-        Me.T_SL_cons(6) = Me.LabelThree
-        Me.T_SL_cons(7) = Me.LabelFour
+        Me.T_SL_cons(0) = Me.label90
+        Me.T_SL_cons(1) = Me.label89
+        Me.T_SL_cons(2) = Me.label88
+        Me.T_SL_cons(3) = Me.label87
+        Me.T_SL_cons(4) = Me.label86
+        Me.T_SL_cons(5) = Me.label85
+        Me.T_SL_cons(6) = Me.label84
+        Me.T_SL_cons(7) = Me.label83
 
-        Me.T_SL_txt(0) = Me.Label54
-        Me.T_SL_txt(1) = Me.Label55
-        Me.T_SL_txt(2) = Me.Label60
-        Me.T_SL_txt(3) = Me.Label59
-        Me.T_SL_txt(4) = Me.Label58
-        Me.T_SL_txt(5) = Me.Label57
-        Me.T_SL_txt(6) = Me.Label562
-        Me.T_SL_txt(7) = Me.Label532
+        Me.T_SL_txt(0) = Me.relayOutput0TextLabel
+        Me.T_SL_txt(1) = Me.relayOutput1TextLabel
+        Me.T_SL_txt(2) = Me.relayOutput2TextLabel
+        Me.T_SL_txt(3) = Me.relayOutput3TextLabel
+        Me.T_SL_txt(4) = Me.relayOutput4TextLabel
+        Me.T_SL_txt(5) = Me.relayOutput5TextLabel
+        Me.T_SL_txt(6) = Me.relayOutput6TextLabel
+        Me.T_SL_txt(7) = Me.relayOutput7TextLabel
 
-        Me.RelayOutputLabels(0) = Me.LabelTwo
-        Me.RelayOutputLabels(1) = Me.LabelOne
-        Me.RelayOutputLabels(2) = Me.Label65
-        Me.RelayOutputLabels(3) = Me.Label64
-        Me.RelayOutputLabels(4) = Me.Label632
-        Me.RelayOutputLabels(5) = Me.Label62
-        Me.RelayOutputLabels(6) = Me.S2_valeur_C
-        Me.RelayOutputLabels(7) = Me.Label612
+        Me.RelayOutputLabels(0) = Me.label82
+        Me.RelayOutputLabels(1) = Me.label81
+        Me.RelayOutputLabels(2) = Me.label80
+        Me.RelayOutputLabels(3) = Me.label79
+        Me.RelayOutputLabels(4) = Me.label78
+        Me.RelayOutputLabels(5) = Me.label77
+        Me.RelayOutputLabels(6) = Me.label59
+        Me.RelayOutputLabels(7) = Me.label76
 
 
         '------SL_B_CheckBox
@@ -226,8 +243,8 @@ Partial Public Class MainForm
         ' entries of each.
         Me.ResetChannelView()
         'lecture des titres des configs
-        Me.ComboBox31.DataSource = MyInstanceProvider.Forms.Donnees.DV_Config_Titre
-        Me.ComboBox31.DisplayMember = "Config_selection"
+        Me.cardConfigComboBox.DataSource = My.Forms.Form1.DV_Config_Titre
+        Me.cardConfigComboBox.DisplayMember = "Id_Config"
     End Sub
 
     Private Sub ResetChannelView()
@@ -264,7 +281,7 @@ Partial Public Class MainForm
         'affectation des objets via connexions RESEAU
         Me.la1018_reseau = True
 
-        Me.LabelEleven.BackColor = Color.Green
+        Me.serverStatusLabel.BackColor = Color.Green
 
         serveur = True
 
@@ -279,37 +296,53 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub OnDeviceAttached(ByVal sender As System.Object, ByVal e As Phidgets.Events.AttachEventArgs) Handles Board.Attach
-        Me.Label5.Text = MessageBoxTexts(2)
-        Me.Label5.BackColor = Color.Green
-        Me.Label15.Text = Trim(Board.SerialNumber)
-        Me.Label4.Text = Board.Name
+        Me.statusTextLabel.Text = MessageBoxTexts(2)
+        Me.statusTextLabel.BackColor = Color.Green
+        Me.serialNumberLabel.Text = Trim(Board.SerialNumber)
+        Me.nameLabel.Text = Board.Name
 
-        Me.LabelThirteen.Visible = False
+        Me.connectionLabel.Visible = False
 
         ' Only a network attach resets the network attempt time.
-        If Me.la1018_reseau Then MyInstanceProvider.Forms.Donnees.Tentative_cnx_reseau = New Date
+        If Me.la1018_reseau Then My.Forms.Form1.Tentative_cnx_reseau = New Date
         Me.LoadBoardConfiguration()
     End Sub
 
     Private Sub OnDeviceDetached(ByVal sender As System.Object, ByVal e As Phidgets.Events.DetachEventArgs) Handles Board.Detach
         Me.ResetChannelView()
-        Me.Label4.Text = MessageBoxTexts(3)
-        Me.Label5.Text = MessageBoxTexts(1)
-        Me.Label5.BackColor = Color.Red
-        Me.Label15.Text = ""
-        Me.LabelThirteen.Visible = True
+        Me.nameLabel.Text = MessageBoxTexts(3)
+        Me.statusTextLabel.Text = MessageBoxTexts(1)
+        Me.statusTextLabel.BackColor = Color.Red
+        Me.serialNumberLabel.Text = ""
+        Me.connectionLabel.Visible = True
 
         ' The timer is stopped so it does not run while no board is attached.
-        Me.Timer28.Stop()
+        Me.timer1.Stop()
+    End Sub
+
+    Private Sub LoadBoardConfiguration()
+        Dim Carterow As Dataset1.CarteRow = My.Forms.Form1.DS_F1.Carte.FindBycarte(CStr(Board.SerialNumber))
+        If Carterow IsNot Nothing Then Me.Config_selectionnee = Carterow.Id_Config
+        Me.SelectConfig(Me, EventArgs.Empty)
+        Me.cardConfigComboBox.Enabled = True
+        Me.configMenuItem.Enabled = True
+        Me.logMenuItem.Enabled = True
+        Me.configButton.Enabled = True
+        Me.newConfigurationButton.Enabled = True
+    End Sub
+
+    ' Form1 calls this when opening the board failed: the window stays open, showing no board.
+    Public Sub cartedemonnage()
+        Me.OnDeviceDetached(Me, Nothing)
     End Sub
 
     Public Sub la1108_Error(ByVal sender As System.Object, ByVal e As Phidgets.Events.ErrorEventArgs) Handles Board.Error
-        Me.LabelThirteen.Visible = False
+        Me.connectionLabel.Visible = False
         Dim message As String = String.Empty
         Try
             ' The window title comes from LesFenetres, keyed by this form's Name. If no entry
             ' is found, the title stays empty, and code 8 then shows no dialog.
-            message = MyInstanceProvider.Forms.Donnees.LesFenetres.Item(Me.Name.ToString()).Text + (vbNewLine + "  ")
+            message = My.Forms.Form1.LesFenetres.Item(Me.Name.ToString()).Text + (vbNewLine + "  ")
         Catch ex As Exception
         End Try
 
@@ -326,7 +359,7 @@ Partial Public Class MainForm
                 ' The dialog is shown only when the form is visible, and the network attempt
                 ' time is reset to Date's default value.
                 If Me.Visible Then MessageBox.Show(MessageBoxTexts(14), message, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                MyInstanceProvider.Forms.Donnees.Tentative_cnx_reseau = New Date
+                My.Forms.Form1.Tentative_cnx_reseau = New Date
                 Me.Board.close()
             Case 32770 'autre logiciel
                 MessageBox.Show(MessageBoxTexts(15), message, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -363,30 +396,30 @@ Partial Public Class MainForm
         ' the text set by OnSensorChanged, so that text must be written first. Example:
         ' multiplier 0.5, raw 400, offset -100, bias 2 gives 0.5 * (400 - 100) + 2 = 152.
         Dim y As Single = Me.AnalogInputMinValues(index) * (Me.T_EA_valeur_B(index).Text + Me.T_EA_décalage(index)) + Me.AnalogInputBiases(index)
-        ' "@" is a literal and # drops zeros, so 152 shows as "@152", -12.6 as "@-13", and 0
-        ' as "@" alone.
-        Me.AnalogInputLabels(index).Text = y.ToString("@###;@-###")
+        ' The value is rounded to a whole number, so 152.4 shows as "152", -12.6 as "-13", and 0
+        ' as "0".
+        Me.AnalogInputLabels(index).Text = y.ToString("0")
     End Sub
 
     Private Sub LogAnalogEntry(ByVal e As String)
         'ecritue
-        Dim ligne As DataRow = Log_Form.DataSet.Log.NewRow
-        ligne("ch_cpt_Id_log") = "A_" + e.ToString
-        ligne("ch_cpt_titre") = Me.T_EA_txt(e).Text
+        Dim ligne As DataRow = Log_Form.Dataset3.Log.NewRow
+        ligne("Voie") = "Voltage_Ratio_Input" + e.ToString
+        ligne("Libelle") = Me.T_EA_txt(e).Text
         Dim date_maintenant As DateTime = DateTime.Now
-        ligne("ch_cpt_Date") = date_maintenant.ToString(MessageBoxTexts(16))
+        ligne("Ladate") = date_maintenant.ToString(MessageBoxTexts(16))
         Dim s As String = Me.AnalogInputLabels(e).Text
         ' The logged value always uses a dot as decimal separator, whatever the current
         ' culture.
         s = Replace(s, ",", ".")
-        ligne("ch_cpt_Valeur") = s
-        Log_Form.DataSet.Log.Rows.Add(ligne)
+        ligne("Valeur") = s
+        Log_Form.Dataset3.Log.Rows.Add(ligne)
 
         ' Moving to the first cell and then clearing it brings the top row into view without
         ' leaving a selection. This is done only once the grid has been created.
-        If Log_Form.ResultsGrid.Created Then
-            Log_Form.ResultsGrid.CurrentCell = Log_Form.ResultsGrid(0, 0)
-            Log_Form.ResultsGrid.CurrentCell = Nothing
+        If Log_Form.DataGridView2.Created Then
+            Log_Form.DataGridView2.CurrentCell = Log_Form.DataGridView2(0, 0)
+            Log_Form.DataGridView2.CurrentCell = Nothing
         End If
 
         ' The log file name uses the same time stamp as the row just added.
@@ -398,9 +431,9 @@ Partial Public Class MainForm
         If Me.T_EL_actif(e.Index) Then
             Me.T_EL_valeur_B(e.Index).Text = e.Value
 
-            ' Same inverted test as for outputs: a true input on a channel named "OFF" counts
+            ' Same inverted test as for outputs: a true input on a channel named "NF" counts
             ' as the inactive state.
-            If e.Value = True And Me.DigitalInputNames(e.Index) = "OFF" Or e.Value = False And Me.DigitalInputNames(e.Index) = "ON" Then
+            If e.Value = True And Me.DigitalInputNames(e.Index) = "NF" Or e.Value = False And Me.DigitalInputNames(e.Index) = "NO" Then
                 'transparent
                 Me.T_EL_valeur_CAL(e.Index).Text = MessageBoxTexts(17)
 
@@ -455,7 +488,7 @@ Partial Public Class MainForm
         ' This gives events per hour. Calls 2000 ms apart show 3600000 / 2000 = 1800.
         Dim f_f1100ms As Double = 3600000.0 / elapsed.TotalMilliseconds
 
-        Me.LabelFourteen.Text = f_f1100ms.ToString("@###")
+        Me.powerCalcLabel.Text = f_f1100ms.ToString("@###")
 
     End Sub
 
@@ -468,7 +501,7 @@ Partial Public Class MainForm
 
             Me.T_SL_valeur_B(e.Index).Checked = e.Value
 
-            If e.Value = True And Me.RelayOutputNames(e.Index) = "OFF" Or e.Value = False And Me.RelayOutputNames(e.Index) = "ON" Then
+            If e.Value = True And Me.RelayOutputNames(e.Index) = "NF" Or e.Value = False And Me.RelayOutputNames(e.Index) = "NO" Then
                 'transparent
                 Me.T_SL_valeur_CAL(e.Index).Text = MessageBoxTexts(17)
                 'masque image A
@@ -494,26 +527,26 @@ Partial Public Class MainForm
 
     Private Sub LogInputEntry(ByVal e As String)
         'ecritue
-        Dim ligne As DataRow = Log_Form.DataSet.Log.NewRow
-        ' The A_, E_ and S_ prefixes tell analogue, digital input and output rows apart in the
-        ' shared log table.
-        ligne("ch_cpt_Id_log") = "E_" + e.ToString
-        ligne("ch_cpt_titre") = Me.T_EL_txt(e).Text
+        Dim ligne As DataRow = Log_Form.Dataset3.Log.NewRow
+        ' The channel kind before the number tells analogue, digital input and output rows apart in
+        ' the shared log table.
+        ligne("Voie") = "Voltage_Input" + e.ToString
+        ligne("Libelle") = Me.T_EL_txt(e).Text
         Dim date_maintenant As DateTime = DateTime.Now
-        ligne("ch_cpt_Date") = date_maintenant.ToString(MessageBoxTexts(16))
+        ligne("Ladate") = date_maintenant.ToString(MessageBoxTexts(16))
         'test si compteur ou entree noteur
         If Me.T_EL_Type_capt(e) = "COMPTEUR" Then
-            ligne("ch_cpt_Valeur") = Me.T_EL_valeur_CPT(e).Text
+            ligne("Valeur") = Me.T_EL_valeur_CPT(e).Text
         End If
         If Me.T_EL_Type_capt(e) = "DETECTEUR" Then
-            ligne("ch_cpt_Valeur") = Me.T_EL_valeur_CAL(e).Text
+            ligne("Valeur") = Me.T_EL_valeur_CAL(e).Text
         End If
 
-        Log_Form.DataSet.Log.Rows.Add(ligne)
+        Log_Form.Dataset3.Log.Rows.Add(ligne)
 
-        If Log_Form.ResultsGrid.Created Then
-            Log_Form.ResultsGrid.CurrentCell = Log_Form.ResultsGrid(0, 0)
-            Log_Form.ResultsGrid.CurrentCell = Nothing
+        If Log_Form.DataGridView2.Created Then
+            Log_Form.DataGridView2.CurrentCell = Log_Form.DataGridView2(0, 0)
+            Log_Form.DataGridView2.CurrentCell = Nothing
         End If
 
         If Me.fichier_LogE_actif Then UpdateLogFileName(date_maintenant)
@@ -521,17 +554,17 @@ Partial Public Class MainForm
 
     Private Sub LogSwitchEntry(ByVal e As String)
         'ecriture
-        Dim ligne As DataRow = Log_Form.DataSet.Log.NewRow
-        ligne("ch_cpt_Id_log") = "S_" + e.ToString
-        ligne("ch_cpt_titre") = Me.T_SL_txt(e).Text
+        Dim ligne As DataRow = Log_Form.Dataset3.Log.NewRow
+        ligne("Voie") = "Digital_Output" + e.ToString
+        ligne("Libelle") = Me.T_SL_txt(e).Text
         Dim date_maintenant As DateTime = DateTime.Now
-        ligne("ch_cpt_Date") = date_maintenant.ToString(MessageBoxTexts(16))
-        ligne("ch_cpt_Valeur") = Me.T_SL_valeur_CAL(e).Text
-        Log_Form.DataSet.Log.Rows.Add(ligne)
+        ligne("Ladate") = date_maintenant.ToString(MessageBoxTexts(16))
+        ligne("Valeur") = Me.T_SL_valeur_CAL(e).Text
+        Log_Form.Dataset3.Log.Rows.Add(ligne)
 
-        If Log_Form.ResultsGrid.Created Then
-            Log_Form.ResultsGrid.CurrentCell = Log_Form.ResultsGrid(0, 0)
-            Log_Form.ResultsGrid.CurrentCell = Nothing
+        If Log_Form.DataGridView2.Created Then
+            Log_Form.DataGridView2.CurrentCell = Log_Form.DataGridView2(0, 0)
+            Log_Form.DataGridView2.CurrentCell = Nothing
         End If
 
         If Me.fichier_LogE_actif Then UpdateLogFileName(date_maintenant)

@@ -21,9 +21,9 @@ Partial Public Class MainForm
             If fichier_logE_en_cours <> temp_fichier_log Then
                 ' The file is written before the log table is cleared. Clearing first would write
                 ' an empty file and mail an empty attachment.
-                Log_Form.GetDataSet().WriteXml(fichier_logE_en_cours)
-                Log_Form.GetDataSet().Log.Clear()
-                If Envoi_mail_Ok = "email" Then
+                Log_Form.Dataset3.WriteXml(fichier_logE_en_cours)
+                Log_Form.Dataset3.Log.Clear()
+                If Envoi_mail_Ok = "True" Then
                     SendLogByMail(fichier_logE_en_cours)
                 End If
                 Num_fichier_log = 1
@@ -36,21 +36,21 @@ Partial Public Class MainForm
                 Static _logWriteCount As Short = 0
                 _logWriteCount = _logWriteCount + 1
                 If _logWriteCount > 99 Then
-                    Log_Form.GetDataSet().WriteXml(fichier_logE_en_cours)
+                    Log_Form.Dataset3.WriteXml(fichier_logE_en_cours)
                     _logWriteCount = 0
                     Dim info As System.IO.FileInfo
                     info = My.Computer.FileSystem.GetFileInfo(fichier_logE_en_cours.ToString)
                     ' Val gives 0 for a size that is not a number, so any file with content is
                     ' rolled over at each 100th call. The size is compared in bytes.
                     If info.Length > Val(Taille_log) Then
-                        If Envoi_mail_Ok = "email" Then
+                        If Envoi_mail_Ok = "True" Then
                             SendLogByMail(fichier_logE_en_cours)
                         End If
                         ' The new file keeps the same minute and differs only by number, for
                         ' example "_ 2.XML" after "_ 1.XML".
                         Num_fichier_log = Num_fichier_log + 1
                         fichier_logE_en_cours = GetLabel15().Text & "E_" & e.ToString("yyyyMMdd_HHmm") & "_" & Str(Num_fichier_log) & ".XML"
-                        Log_Form.GetDataSet().Log.Clear()
+                        Log_Form.Dataset3.Log.Clear()
                     End If
                 End If
 
@@ -91,15 +91,15 @@ Partial Public Class MainForm
     Public Sub smtp_SendCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs)
     End Sub
 
-    Private Sub OpenWebsite(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenWebsite(ByVal sender As Object, ByVal e As System.EventArgs) Handles logoButton.Click, helpMenuItem.Click
         Try
-            System.Diagnostics.Process.Start(My.Settings.siteweb)
+            System.Diagnostics.Process.Start(My.Forms.Form1.siteweb)
         Catch msg As Exception
             ' The message shows the event arguments and the sender, not the exception.
             MsgBox(MessageBoxTexts(0) & e.ToString & MessageBoxTexts(1) & sender.ToString)
         End Try
     End Sub
-    Private Sub OpenConfigEditor(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenConfigEditor(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles configButton.Click, modifyMenuItem.Click
         ' FindStringExact returns -1 when the name is not in the list, so the editor only opens
         ' for a known configuration.
         GetComboBox31().SelectedIndex = GetComboBox31().FindStringExact(Config_selectionnee)
@@ -112,7 +112,7 @@ Partial Public Class MainForm
             manage_form.Left = Me.Left + 450
             manage_form.dataview10 = GetDataView18()
             manage_form.dataview11 = GetDataView11()
-            manage_form.dataset120 = My.Settings.DS_F1
+            manage_form.dataset120 = My.Forms.Form1.DS_F1
             manage_form.StartPosition = System.Windows.Forms.FormStartPosition.Manual
             manage_form.Anchor = System.Windows.Forms.AnchorStyles.Left
             manage_form.Form10 = Me
@@ -132,13 +132,13 @@ Partial Public Class MainForm
             If GetComboBox31().SelectedIndex > -1 Then
                 charge_config_EA()
                 charge_config_EL()
-
+                charge_config_SL()
             Else
                 MsgBox(Config_selectionnee & MessageBoxTexts(9) & vbCrLf & vbCrLf & MessageBoxTexts(21))
             End If
         End If
     End Sub
-    Private Sub AddNewConfig(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddNewConfig(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles newConfigurationButton.Click, createMenuItem.Click
         Dim config_titre As String
         config_titre = InputBox(MessageBoxTexts(22), MessageBoxTexts(23), MessageBoxTexts(24), Me.Left + 400, Me.Top + 100)
         ' Cancel returns an empty string, and the unchanged default text is also treated as no
@@ -146,7 +146,7 @@ Partial Public Class MainForm
         If (config_titre = String.Empty) Or (config_titre = MessageBoxTexts(24)) Then Exit Sub
         ' Find returns a negative index when no row matches, so a title already in the view is
         ' refused.
-        If My.Settings.DV_Config_Titre.Find(config_titre) >= 0 Then
+        If My.Forms.Form1.DV_Config_Titre.Find(config_titre) >= 0 Then
             MsgBox(MessageBoxTexts(25))
             Exit Sub
         Else
@@ -157,7 +157,7 @@ Partial Public Class MainForm
         If Not simulation And Board.Attached Then
             Dim Carterow As Dataset1.CarteRow
             ' Boards are keyed by their serial number as a string.
-            Carterow = My.Settings.DS_F1.Carte.FindByNum_serie(CStr(Board.SerialNumber))
+            Carterow = My.Forms.Form1.DS_F1.Carte.FindBycarte(CStr(Board.SerialNumber))
             If Carterow IsNot Nothing Then
 
                 Carterow.Id_Config = config_titre
@@ -179,61 +179,61 @@ Partial Public Class MainForm
         Dim appareil_suiv As String
         Dim val_cal_suiv_nbr As Short
         Dim indice As Short
-        appareil_suiv = "Carte"
+        appareil_suiv = "Titre"
         masque_suiv = String.Empty
         reper_suiv = "N/A" & e
         signe_suiv = MessageBoxTexts(27)
         val_cal_suiv = 0
         masque_suiv_nbr = 2
         val_cal_suiv_nbr = 1
-        ' The configuration gets one "Carte" header row plus 8 rows each for "entree", "Lentree"
-        ' and "sortie", 25 rows in all.
-        My.Settings.DS_F1.Config.Addconfig(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "N/C", val_cal_suiv_nbr, False)
+        ' The configuration gets one "Titre" header row plus 8 rows each for "Voltage_Ratio_Input",
+        ' "Voltage_Input" and "Digital_Output", 25 rows in all.
+        My.Forms.Form1.DS_F1.Config.AddConfigRow(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "NF", val_cal_suiv_nbr, False)
         For indice = 0 To 7
-            appareil_suiv = "entree"
+            appareil_suiv = "Voltage_Ratio_Input"
             masque_suiv = Str(indice)
             ' The label uses a 1-based number and the mask uses the 0-based channel. Str adds a
             ' leading space to each.
             reper_suiv = MessageBoxTexts(28) & Str(indice + 1) & MessageBoxTexts(29) & Str(indice)
-            My.Settings.DS_F1.Config.Addconfig(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "N/C", val_cal_suiv_nbr, False)
+            My.Forms.Form1.DS_F1.Config.AddConfigRow(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "NF", val_cal_suiv_nbr, False)
         Next
         For indice = 0 To 7
-            appareil_suiv = "Lentree"
+            appareil_suiv = "Voltage_Input"
             masque_suiv = Str(indice)
             reper_suiv = MessageBoxTexts(30) & Str(indice + 1) & MessageBoxTexts(29) & Str(indice)
-            My.Settings.DS_F1.Config.Addconfig(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "N/C", val_cal_suiv_nbr, False)
+            My.Forms.Form1.DS_F1.Config.AddConfigRow(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "NF", val_cal_suiv_nbr, False)
         Next
         For indice = 0 To 7
-            appareil_suiv = "sortie"
+            appareil_suiv = "Digital_Output"
             masque_suiv = Str(indice)
             reper_suiv = MessageBoxTexts(31) & Str(indice + 1) & MessageBoxTexts(29) & Str(indice)
-            My.Settings.DS_F1.Config.Addconfig(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "N/C", val_cal_suiv_nbr, False)
+            My.Forms.Form1.DS_F1.Config.AddConfigRow(e, appareil_suiv, masque_suiv, reper_suiv, signe_suiv, val_cal_suiv, False, False, masque_suiv_nbr, "NF", val_cal_suiv_nbr, False)
         Next
         ' All 25 rows are accepted and written together, so the file never holds half a
         ' configuration.
-        My.Settings.DS_F1.Config.AcceptChanges()
-        My.Settings.DS_F1.WriteXml(fichier_config)
+        My.Forms.Form1.DS_F1.Config.AcceptChanges()
+        My.Forms.Form1.DS_F1.WriteXml(fichier_config)
         GetComboBox31().Refresh()
     End Sub
-    Private Sub BuildConfigMenu(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BuildConfigMenu(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles configMenuItem.DropDownOpening
         GetMenuItemTen().DropDownItems.Clear()
         Dim ligne As DataRow
         Dim CHILD_MENUITEM As ToolStripItem
-        For Each ligne In My.Settings.DS_F1.Config
-            ' Only the "Carte" header rows are listed, so each configuration appears once.
-            If ligne("Appareil").ToString = "Carte" Then
+        For Each ligne In My.Forms.Form1.DS_F1.Config
+            ' Only the "Titre" header rows are listed, so each configuration appears once.
+            If ligne("Type").ToString = "Titre" Then
                 CHILD_MENUITEM = GetMenuItemTen().DropDownItems.Add(ligne("Id_Config").ToString, Nothing, AddressOf SelectConfigFromMenu)
                 CHILD_MENUITEM.Name = ligne("Id_Config").ToString
                 CHILD_MENUITEM.Text = ligne("Id_Config").ToString
             End If
         Next
     End Sub
-    Private Sub BuildLockedConfigMenu(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BuildLockedConfigMenu(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles configMenuItem.DropDownOpening
         GetMenuItemNine().DropDownItems.Clear()
         Dim ligne As DataRow
         Dim CHILD_MENUITEM As ToolStripItem
-        For Each ligne In My.Settings.DS_F1.Config
-            If ligne("Appareil").ToString = "Carte" Then
+        For Each ligne In My.Forms.Form1.DS_F1.Config
+            If ligne("Type").ToString = "Titre" Then
                 CHILD_MENUITEM = GetMenuItemNine().DropDownItems.Add(ligne("Id_Config").ToString, Nothing, AddressOf DeleteConfig)
                 CHILD_MENUITEM.Name = ligne("Id_Config").ToString
                 CHILD_MENUITEM.Text = ligne("Id_Config").ToString
@@ -251,16 +251,16 @@ Partial Public Class MainForm
         Dim msg As String
         ' Deletion is refused while any open window uses this configuration or any board is bound
         ' to it.
-        For Each f As MainForm In My.Settings.LesFenetres.Values
+        For Each f As MainForm In My.Forms.Form1.LesFenetres.Values
             If f.Config_selectionnee = titre_config Then
                 msg = MessageBoxTexts(32) & Chr(13) & "'" & titre_config & "'" & MessageBoxTexts(33) & Chr(13) & "'" & f.Text & "'"
                 MsgBox(msg, vbExclamation)
                 Exit Sub
             End If
         Next
-        For Each Carterow In My.Settings.DS_F1.Carte
+        For Each Carterow In My.Forms.Form1.DS_F1.Carte
             If Carterow.Id_Config = titre_config Then
-                msg = MessageBoxTexts(32) & Chr(13) & "'" & titre_config & "'" & MessageBoxTexts(34) & Chr(13) & "'" & Carterow.Num_serie & "'"
+                msg = MessageBoxTexts(32) & Chr(13) & "'" & titre_config & "'" & MessageBoxTexts(34) & Chr(13) & "'" & Carterow.carte & "'"
                 MsgBox(msg, vbExclamation)
                 Exit Sub
             End If
@@ -268,17 +268,17 @@ Partial Public Class MainForm
         If MsgBox(MessageBoxTexts(35) & titre_config, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Dim filtre As String
             Dim Dataview10_row As DataRowView
-            GetDataView18().Table = My.Settings.DS_F1.Config
+            GetDataView18().Table = My.Forms.Form1.DS_F1.Config
             ' Single quotes are doubled for the filter literal, so a title a'b becomes 'a''b'.
-            filtre = "id_config = '" & Replace(titre_config, "'", "''") & "'" & " AND Masque"
+            filtre = "id_config = '" & Replace(titre_config, "'", "''") & "'" & " AND NOT Masque"
             GetDataView18().RowFilter = filtre
             For Each Dataview10_row In GetDataView18()
                 Dataview10_row.Delete()
             Next
-            My.Settings.DS_F1.Config.AcceptChanges()
-            My.Settings.DS_F1.WriteXml(fichier_config)
+            My.Forms.Form1.DS_F1.Config.AcceptChanges()
+            My.Forms.Form1.DS_F1.WriteXml(fichier_config)
             ' The shared view is filtered back to the selected configuration after the deletion.
-            filtre = "id_config = '" & Replace(Config_selectionnee, "'", "''") & "'" & " AND Masque"
+            filtre = "id_config = '" & Replace(Config_selectionnee, "'", "''") & "'" & " AND NOT Masque"
             GetDataView18().RowFilter = filtre
         End If
 
@@ -289,13 +289,13 @@ Partial Public Class MainForm
         Dim Carterow As Dataset1.CarteRow
 
 
-        For Each Carterow In My.Settings.DS_F1.Carte
+        For Each Carterow In My.Forms.Form1.DS_F1.Carte
             ' A board is matched by the serial number shown on the label, which reads "SIMULATION"
             ' in simulation mode.
-            If Carterow.Num_serie = GetLabel15().Text Then
+            If Carterow.carte = GetLabel15().Text Then
                 Carterow.Id_Config = Config_selectionnee
-                My.Settings.DS_F1.Carte.AcceptChanges()
-                My.Settings.DS_F1.WriteXml(fichier_config)
+                My.Forms.Form1.DS_F1.Carte.AcceptChanges()
+                My.Forms.Form1.DS_F1.WriteXml(fichier_config)
             End If
         Next
         charge_config_EA()
@@ -303,7 +303,7 @@ Partial Public Class MainForm
         charge_config_SL()
     End Sub
 
-    Private Sub ToggleRelayButton(ByVal sender As Button, ByVal e As EventArgs)
+    Private Sub ToggleRelayButton(ByVal sender As Button, ByVal e As EventArgs) Handles testButton2.Click, testButton3.Click, testButton4.Click, testButton5.Click, testButton6.Click, testButton7.Click
 
 
         Dim numr As Integer
@@ -320,7 +320,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub SimulationTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SimulationTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer1.Tick
         If Not simulation Then
             ' With a board attached, output 0 is pulsed on for 50 ms, then left off for a random
             ' 100 to 4999 ms before the next pulse.
@@ -434,20 +434,20 @@ Partial Public Class MainForm
         ' Inputs not marked active are ignored.
         If T_EL_actif(rUng) Then
             T_EL_valeur_B(rUng).Text = valeur
-            ' And binds tighter than Or, so this reads (on and "N/O") or (off and "N/C").
-            If valeur And DigitalInputNames(rUng) = "N/O" Or Not valeur And DigitalInputNames(rUng) = "N/C" Then
-                T_EL_valeur_CAL(rUng).Text = MessageBoxTexts(16)
+            ' And binds tighter than Or, so this reads (on and "NF") or (off and "NO").
+            If valeur And DigitalInputNames(rUng) = "NF" Or Not valeur And DigitalInputNames(rUng) = "NO" Then
+                T_EL_valeur_CAL(rUng).Text = MessageBoxTexts(17)
                 DigitalInputLabels(rUng).Hide()
-                ' A counter input ("Cpt") is logged only when it counts, not in this branch.
-                If T_EL_Type_capt(rUng) <> "Cpt" Then
+                ' A counter input ("COMPTEUR") is logged only when it counts, not in this branch.
+                If T_EL_Type_capt(rUng) <> "COMPTEUR" Then
                     If T_EL_log(rUng) Then
                         LogInputEntry(rUng)
                     End If
                 End If
             Else
-                T_EL_valeur_CAL(rUng).Text = MessageBoxTexts(15)
+                T_EL_valeur_CAL(rUng).Text = MessageBoxTexts(18)
                 DigitalInputLabels(rUng).Show()
-                If T_EL_Type_capt(rUng) = "Cpt" Then
+                If T_EL_Type_capt(rUng) = "COMPTEUR" Then
 
                     T_EL_temp_CPT(rUng) = T_EL_temp_CPT(rUng) + 1
                     ' The prescaler turns pulses into counts. With a value of 10, the shown count
@@ -474,7 +474,7 @@ Partial Public Class MainForm
         If T_SL_actif(rUng) Then
             T_SL_valeur_B(rUng).Checked = valeur
             ' Unlike the inputs, an output is logged in both branches.
-            If valeur And RelayOutputNames(rUng) = "N/O" Or Not valeur And RelayOutputNames(rUng) = "N/C" Then
+            If valeur And RelayOutputNames(rUng) = "NF" Or Not valeur And RelayOutputNames(rUng) = "NO" Then
 
                 T_SL_valeur_CAL(rUng).Text = MessageBoxTexts(17)
                 RelayOutputLabels(rUng).Hide()
@@ -491,7 +491,7 @@ Partial Public Class MainForm
         End If
 
     End Sub
-    Private Sub InitLogFileName()
+    Private Sub InitLogFileName() Handles startRecordingMenuItem.Click
 
         Dim Timenow As Date
         Timenow = Date.Now
@@ -508,7 +508,7 @@ Partial Public Class MainForm
         End If
 
     End Sub
-    Private Sub ExitApplication(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExitApplication(ByVal sender As Object, ByVal e As System.EventArgs) Handles quitButton.Click
         Close()
     End Sub
 

@@ -5,14 +5,14 @@ Imports System.Text.RegularExpressions
 
 Public Class Validation
     Public Système As String
-    Public Chemin_HKCU As String = MyInstanceProvider.Forms.MainForm.Chemin_HKCU
+    Public Chemin_HKCU As String = My.Forms.Form1.Chemin_HKCU
     Dim Tableau(10) As String
     Dim rm As New System.Resources.ResourceManager("PCR_Automation.LanguageGB", _
        System.Reflection.Assembly.GetExecutingAssembly())
     'Pour la traduction des tooltiptext
     Dim TicketGB As New CultureInfo("en-GB")
     Dim TicketFR As New CultureInfo("fr-FR")
-    Dim TicketCH As New CultureInfo("LanguageCH")
+    Dim TicketES As New CultureInfo("es-ES")
 
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosing
 
@@ -21,13 +21,13 @@ Public Class Validation
 
     'Fait apparaître une fenêtre pour que l'utilisateur rentre Nom Prénom et Email si HKCU n'existe pas ou est vide
     Private Sub Validation_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim langue As String = MyInstanceProvider.Forms.MainForm.langue
-        If langue = "English" Then
+        Dim langue As String = My.Forms.Form1.langue
+        If langue = "fr" Then
             Thread.CurrentThread.CurrentUICulture = TicketFR
-        ElseIf langue = "Français" Then
+        ElseIf langue = "en" Then
             Thread.CurrentThread.CurrentUICulture = TicketGB
-        ElseIf langue = "Deutsch" Then
-            Thread.CurrentThread.CurrentUICulture = TicketCH
+        ElseIf langue = "es" Then
+            Thread.CurrentThread.CurrentUICulture = TicketES
         Else
             Thread.CurrentThread.CurrentUICulture = TicketGB
 
@@ -46,7 +46,7 @@ Public Class Validation
             Système = Validation_License.GetValue("Système", "Inconu").ToString()
         Catch ex As Exception
             MsgBox(Tableau(4))
-            MyInstanceProvider.Forms.MainForm.Close()
+            My.Forms.Form1.Close()
         End Try
 
 
@@ -68,7 +68,7 @@ Public Class Validation
                 Acheter.Text = Tableau(3)
             Case Else
                 MsgBox(Tableau(4))
-                MyInstanceProvider.Forms.MainForm.Close()
+                My.Forms.Form1.Close()
 
         End Select
         If Validation_License IsNot Nothing Then Validation_License.Close()
@@ -88,9 +88,9 @@ Public Class Validation
             Dim Post_Data() As Byte
             Dim Contenu As String = String.Empty
             'variable qui va envoyer les données
-            Contenu = "Nom=" + NomV.Text + "&Prénom=" + PrénomV.Text + "&Email=" + EmailV.Text + "&IP=" + MyInstanceProvider.Forms.MainForm.codage(MyInstanceProvider.Forms.MainForm.IdMat, 7) + _
-                      "&Langue=" + MyInstanceProvider.Forms.MainForm.langue + "&NomduProduit=" + MyInstanceProvider.Forms.MainForm.NomduProduit + "&Version=" + MyInstanceProvider.Forms.MainForm.Version _
-                       + "&Nom_Prenom=" + NomV.Text + " " + PrénomV.Text + "&Mac=" + MyInstanceProvider.Forms.MainForm.Macad + "&Clef=" + Replace(Clef_activation.Text, "-", String.Empty)
+            Contenu = "Nom=" + NomV.Text + "&Prénom=" + PrénomV.Text + "&Email=" + EmailV.Text + "&IP=" + My.Forms.Form1.codage(My.Forms.Form1.MachineId, 7) + _
+                      "&Langue=" + My.Forms.Form1.langue + "&NomduProduit=" + My.Forms.Form1.NomduProduit + "&Version=" + My.Forms.Form1.Version _
+                       + "&Nom_Prenom=" + NomV.Text + " " + PrénomV.Text + "&Mac=" + My.Forms.Form1.Macad + "&Clef=" + Replace(Clef_activation.Text, "-", String.Empty)
 
             Label1.Text = Contenu
             Post_Data = System.Text.Encoding.Default.GetBytes(Contenu)
@@ -130,7 +130,7 @@ Public Class Validation
             Validation.Flush()
         Catch ex As Exception
             MsgBox(Tableau(4) + vbCrLf + ex.Message.ToString())
-            MyInstanceProvider.Forms.MainForm.Close()
+            My.Forms.Form1.Close()
         End Try
 
     End Sub

@@ -13,7 +13,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.Acquisition.My.Forms.Validation
+            Me.MainForm = Global.Acquisition.My.Forms.Form1
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
