@@ -144,14 +144,14 @@ Public Class Dataset1
             Columns.Add("carte", GetType(String))
             Columns.Add("Id_Config", GetType(String))
             Columns.Add("Ratiometric", GetType(Boolean))
-            Columns.Add("Locale", GetType(String))
+            Columns.Add("Locale", GetType(Boolean))
             Columns.Add("Adresse", GetType(String)).DefaultValue = ""
             Columns.Add("Port", GetType(String)).DefaultValue = ""
             Columns.Add("MdP", GetType(String)).DefaultValue = ""
             PrimaryKey = New DataColumn() {Columns("carte")}
         End Sub
 
-        Public Function AddCarteRow(ByVal carte As String, ByVal Id_Config As String, ByVal Ratiometric As Boolean, ByVal Locale As String, ByVal Adresse As String, ByVal Port As String, ByVal MdP As String) As CarteRow
+        Public Function AddCarteRow(ByVal carte As String, ByVal Id_Config As String, ByVal Ratiometric As Boolean, ByVal Locale As Boolean, ByVal Adresse As String, ByVal Port As String, ByVal MdP As String) As CarteRow
             Return CType(Rows.Add(carte, Id_Config, Ratiometric, Locale, Adresse, Port, MdP), CarteRow)
         End Function
 

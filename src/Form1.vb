@@ -185,7 +185,7 @@ Public Class Form1
             Adresse_mail_Dest = DS_F1.AppliConfig.FindByAC_Nom("adresse_mail_dest").AC_Valeur.ToString
             Serveur_smtp = DS_F1.AppliConfig.FindByAC_Nom("serveur_smtp").AC_Valeur.ToString
             Taille_log = Val(DS_F1.AppliConfig.FindByAC_Nom("taille_log").AC_Valeur.ToString)
-            Envoi_mail_Ok = Val(DS_F1.AppliConfig.FindByAC_Nom("mail_debut_ok").AC_Valeur.ToString)
+            Envoi_mail_Ok = DS_F1.AppliConfig.FindByAC_Nom("mail_debut_ok").AC_Valeur.ToString
             mail_test_on = DS_F1.AppliConfig.FindByAC_Nom("mail_test_on").AC_Valeur.ToString
             mail_test_periode = Val(DS_F1.AppliConfig.FindByAC_Nom("mail_test_periode").AC_Valeur.ToString)
         Catch ex As Exception
@@ -1582,7 +1582,7 @@ Public Class Form1
             Me.dtF1.ReadXml(Me.OpenFileDialog1.FileNames(i))
         Next
 
-        f.DataGridView2.DataSource = f.Dataset3.Tables(0)
+        f.DataGridView2.DataSource = f.Dataset3
 
         f.Top = Me.Top + 23
         f.Left = Me.Left + 450

@@ -44,13 +44,15 @@ Public Class Liste_Cnx
         ' edits made in this window.
         My.Forms.Form1.DS_F1.Carte.AcceptChanges()
         ' The "Id_Config" value of each row must match an ID_Config in DV_Config_Titre, or the grid
-        ' raises DataError. Set before the rebind below: Mono binds a column only when the grid binds.
+        ' raises DataError. Set before the rebind below: Mono binds a column, and gives a combo
+        ' column's list to its cells, only when the grid makes the rows.
         Me.IdConfigDataGridViewTextBoxColumn.DataPropertyName = "Id_Config"
+        Me.IdConfigDataGridViewTextBoxColumn.DataSource = My.Forms.Form1.DV_Config_Titre
+        Me.IdConfigDataGridViewTextBoxColumn.ValueMember = "ID_Config"
+        Me.IdConfigDataGridViewTextBoxColumn.DisplayMember = "ID_Config"
         ' This rebinds the grid from the designer's Dataset1 to Form1's view, so edits land in
         ' Form1.DS_F1.
         Me.DataGridView1.DataSource = My.Forms.Form1.DV_Carte_Liste
-        Me.IdConfigDataGridViewTextBoxColumn.DataSource = My.Forms.Form1.DV_Config_Titre
-        Me.IdConfigDataGridViewTextBoxColumn.ValueMember = "ID_Config"
 
 
     End Sub
@@ -60,6 +62,11 @@ Public Class Liste_Cnx
         CellTest = DataGridView1.CanFocus
     End Sub
 
+    Private Sub DataGridView1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView1.EditingControlShowing
+        ' Mono's list editor starts on the first configuration, not on the card's own.
+        If TypeOf e.Control Is ComboBox Then CType(e.Control, ComboBox).SelectedValue = DataGridView1.CurrentCell.Value
+    End Sub
+
     Private Sub DataGridView1_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellValueChanged
 
 
@@ -67,9 +74,9 @@ Public Class Liste_Cnx
         ' Enregistrer.
         If DataGridView1.CanFocus Then
             Enregistrer.Enabled = True
-            ' Indexes 4, 5 and 6 are Adresse, Port and Mdp in the order they were added. Dragging
-            ' columns changes only DisplayIndex, not ColumnIndex.
-            If (DataGridView1.CurrentCell.ColumnIndex = 4 Or DataGridView1.CurrentCell.ColumnIndex = 5 Or DataGridView1.CurrentCell.ColumnIndex = 6) And (DataGridView1.CurrentRow.Cells("PortDataGridViewTextBoxColumn").Value <> String.Empty Or DataGridView1.CurrentRow.Cells("AdresseDataGridViewTextBoxColumn").Value <> String.Empty Or DataGridView1.CurrentRow.Cells("MdPDataGridViewTextBoxColumn").Value <> String.Empty) And DataGridView1.CurrentRow.Cells("LocaleDataGridViewTextBoxColumn").Value = True Then
+            ' The message answers the user's own edit of the current cell (ticking Locale, or typing
+            ' an address, port or password), not the clearing below, which changes other cells.
+            If e.ColumnIndex = DataGridView1.CurrentCell.ColumnIndex And (DataGridView1.CurrentRow.Cells("PortDataGridViewTextBoxColumn").Value <> String.Empty Or DataGridView1.CurrentRow.Cells("AdresseDataGridViewTextBoxColumn").Value <> String.Empty Or DataGridView1.CurrentRow.Cells("MdPDataGridViewTextBoxColumn").Value <> String.Empty) And DataGridView1.CurrentRow.Cells("LocaleDataGridViewTextBoxColumn").Value = True Then
                 MsgBox(Msg(1))
             End If
             ' A local board keeps no address, port or password. Each assignment raises

@@ -32,6 +32,8 @@ Public Class Validation
             Thread.CurrentThread.CurrentUICulture = TicketGB
 
         End If
+        ' Aide is designer text: read again, it follows a language chosen after the form was built.
+        Aide.Text = New System.ComponentModel.ComponentResourceManager(GetType(Validation)).GetString("Aide.Text")
         Traduction()
         Me.CenterToScreen()
         Clef_activation.Mask = "#####-#####-#####-#####"

@@ -59,6 +59,8 @@ Friend Module Harness
     End Sub
 
     Private Sub Pompe_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Pompe.Tick
+        ' A form shown again (the program reuses its default instances) is answered again.
+        Vus.RemoveWhere(Function(f As Form) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal AndAlso f.Visible AndAlso Vus.Add(f) Then
                 Dim texte As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
