@@ -37,7 +37,7 @@ Public Class Langue
     End Sub
 
     ''' <summary>Spanish is the branch that Form4, Liste_Cnx and Validation first wrote for another language.
-    ''' Validation is built while French is current, so its designer text must follow the later choice too.</summary>
+    ''' Validation, first shown in French, is shown again: its designer text must follow the choice too.</summary>
     <Fact>
     Public Sub LesFenetresOuvertesEnsuiteSuiventLaLangueChoisie()
         Dim f As Acquisition.Form1 = Harness.Demarrer()
@@ -47,16 +47,14 @@ Public Class Langue
                                If TypeOf d Is Acquisition.Validation Then vus.Add(CType(d, Acquisition.Validation).Aide.Text.Substring(0, 24))
                                d.Close()
                            End Sub
-        Assert.StartsWith("Pour enregistrer", Acquisition.My.MyProject.Forms.Validation.Aide.Text)
+        f.VersionIllimitéeToolStripMenuItem.PerformClick()
+        Harness.Attendre()
         f.Espagnol_ToolStripMenuItem.PerformClick()
         f.ConfigurationGénéraleToolStripMenuItem.PerformClick()
         Harness.Attendre()
         f.VersionIllimitéeToolStripMenuItem.PerformClick()
         Harness.Attendre()
-        ' The harness answers a form only once, so the default instances shown here are dropped.
-        Acquisition.My.MyProject.Forms.Form4 = Nothing
-        Acquisition.My.MyProject.Forms.Validation = Nothing
-        Assert.Equal({"Configuración general | Cerrar", "Registro del programa | Cerrar", "Para registrar el progra"}, vus)
+        Assert.Equal({"Enregistrement du logiciel | Fermer", "Pour enregistrer le logi", "Configuración general | Cerrar", "Registro del programa | Cerrar", "Para registrar el progra"}, vus)
 
         f.GérerLaListeToolStripMenuItem.PerformClick()
         Harness.Attendre()
