@@ -163,12 +163,12 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Reads every other byte, starting with the first, as a decimal followed by a space. Example:
-    ''' {10, 20, 30} gives "10 30 ".
+    ''' Reads every byte as a decimal followed by a space. Example:
+    ''' {10, 20, 30} gives "10 20 30 ".
     ''' </summary>
     Public Function ByteArrayToString(ByVal arrInput() As Byte) As String
         Dim sOutput As String = String.Empty
-        For i As Integer = 0 To arrInput.Length - 1 Step 2
+        For i As Integer = 0 To arrInput.Length - 1
             sOutput &= arrInput(i).ToString + " "
         Next
         Return sOutput.ToString().ToLower
@@ -180,7 +180,7 @@ Public Class Form1
         Try
             ' FindByAC_Nom returns Nothing for a missing key, so the first missing setting raises
             ' an exception here. Settings read before it keep their values. Those after it stay
-            ' Nothing, which VB treats as equal to String.Empty in the checks below.
+            ' Nothing.
             Adresse_mail_Exp = DS_F1.AppliConfig.FindByAC_Nom("adresse_mail_exp").AC_Valeur.ToString
             Adresse_mail_Dest = DS_F1.AppliConfig.FindByAC_Nom("adresse_mail_dest").AC_Valeur.ToString
             Serveur_smtp = DS_F1.AppliConfig.FindByAC_Nom("serveur_smtp").AC_Valeur.ToString
@@ -189,33 +189,33 @@ Public Class Form1
             mail_test_on = DS_F1.AppliConfig.FindByAC_Nom("mail_test_on").AC_Valeur.ToString
             mail_test_periode = Val(DS_F1.AppliConfig.FindByAC_Nom("mail_test_periode").AC_Valeur.ToString)
         Catch ex As Exception
-            ' Placeholder rows are added only for settings that are still empty, and then the file
+            ' Placeholder rows are added only for settings that have no row, and then the file
             ' is saved so they exist on the next start.
-            If Adresse_mail_Exp = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("adresse_mail_exp") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("adresse_mail_exp", "Votre adresse mail d'expediteur")
 
             End If
-            If Adresse_mail_Dest = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("adresse_mail_dest") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("adresse_mail_dest", "destinataire mail")
 
             End If
-            If Serveur_smtp = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("serveur_smtp") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("serveur_smtp", "serveur smtp")
 
             End If
-            If Taille_log = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("taille_log") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("taille_log", "Taille max fichier log")
 
             End If
-            If Envoi_mail_Ok = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("mail_debut_ok") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("mail_debut_ok", "False")
 
             End If
-            If mail_test_on = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("mail_test_on") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("mail_test_on", "False")
 
             End If
-            If mail_test_periode = String.Empty Then
+            If DS_F1.AppliConfig.FindByAC_Nom("mail_test_periode") Is Nothing Then
                 DS_F1.AppliConfig.Rows.Add("mail_test_periode", "60")
 
             End If
@@ -227,7 +227,7 @@ Public Class Form1
         If mail_test_on = "True" Then
             ' The period is in minutes. Example: 15 gives 15 × 1000 × 60 = 900000 ms. It must be a
             ' positive number, because the timer rejects an interval of 0.
-            Me.Timer2.Interval = mail_test_periode * 1000 * 60
+            Me.Timer2.Interval = Math.Max(1, Val(mail_test_periode)) * 1000 * 60
             Me.Timer2.Start()
         End If
 
@@ -1401,14 +1401,14 @@ Public Class Form1
 
                     If (Code = 8) Then
                         MessageBox.Show(sinfo(15) + " : le canal est occupé, un deuxieme logiciel doit etre connecté ou l'autodetect doit etre coché", title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        Board.close()
+                        LesFenetres(tndf).Board.close()
                     ElseIf (Code = 12) Then
                         MessageBox.Show(sinfo(16), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     ElseIf (Code = 32769) Then
                         MessageBox.Show(sinfo(17), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     ElseIf (Code = 32770) Then
                         MessageBox.Show(sinfo(18), title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        Board.close()
+                        LesFenetres(tndf).Board.close()
                     Else
                         MessageBox.Show("Erreur sur " + sender.ToString() + " Description : " + ex.Description + " Code : " + ex.Code.ToString + " Type : " + ex.Type.ToString + ".", title, MessageBoxButtons.OK, MessageBoxIcon.Error)
 

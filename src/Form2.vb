@@ -345,9 +345,9 @@ Public Class Form2
             Select Case msgboxresutlat
                 Case MsgBoxResult.Ok
                     Select Case type_voie_en_cours
-                        Case "EA" : EA_Configuration_detaillé(type_voie_en_cours) : Form10.charge_config_EA()
-                        Case "EL" : EL_Configuration_detaillé(type_voie_en_cours) : Form10.charge_config_EL()
-                        Case "SL" : SL_Configuration_detaillé(type_voie_en_cours) : Form10.charge_config_SL()
+                        Case "EA" : EA_Configuration_detaillé(voie_en_cours) : Form10.charge_config_EA()
+                        Case "EL" : EL_Configuration_detaillé(voie_en_cours) : Form10.charge_config_EL()
+                        Case "SL" : SL_Configuration_detaillé(voie_en_cours) : Form10.charge_config_SL()
                     End Select
                 Case MsgBoxResult.Cancel
                     Combo_Num_voie.SelectedIndex = index_combo_type

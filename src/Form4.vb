@@ -142,7 +142,7 @@ Public Class Form4
     Private Sub mail_test_periode_f4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MailTestPeriodNumeric.TextChanged
         ' The period is in minutes and the interval in milliseconds, so 5 minutes gives 5 × 1000 ×
         ' 60 = 300000. Val gives 0 for empty or non-numeric text.
-        My.Forms.Form1.Timer2.Interval = Val(Me.MailTestPeriodNumeric.Text) * 1000 * 60
+        My.Forms.Form1.Timer2.Interval = Math.Max(1, Val(Me.MailTestPeriodNumeric.Text)) * 1000 * 60
         My.Forms.Form1.mail_test_periode = Me.MailTestPeriodNumeric.Text
     End Sub
 #Region "traduction"

@@ -18,7 +18,7 @@ Partial Public Class MainForm
         End Set
     End Property
 
-    Private Sub OnPorteStateChanged(ByVal e As Object, ByVal lesargs As System.EventArgs) Handles Me.FormClosed, Me.FormClosing
+    Private Sub OnPorteStateChanged(ByVal e As Object, ByVal lesargs As System.EventArgs)
         Dim typechg As String
         Dim ent_chg As DoorChannel
         Dim une_sortie As DoorChannel
@@ -199,10 +199,10 @@ Partial Public Class MainForm
         Dim i As Int32
         Dim strOutput As String = String.Empty
 
-        ' Step 2 takes only the bytes at even positions, each in decimal followed by the
-        ' separator. For {10, 20, 30} the result holds 10 and 30 only, and an empty array gives an
+        ' Each byte is written in decimal followed by the separator. For {10, 20, 30} the
+        ' result holds 10, 20 and 30, and an empty array gives an
         ' empty string.
-        For i = 0 To arrInput.Length - 1 Step 2
+        For i = 0 To arrInput.Length - 1
             strOutput &= arrInput(i).ToString() & StringTable.GetString(-252688589)
         Next
 

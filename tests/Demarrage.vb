@@ -29,11 +29,17 @@ Public Class Demarrage
         Assert.NotNull(ds.Carte.FindBycarte("Config_generale"))
         Assert.NotEmpty(ds.Capteur.Rows)
 
-        ' The next start reads the file back instead of writing the defaults again.
+        ' The next start reads the file back instead of writing the defaults again. A setting
+        ' missing before others gets its placeholder back, and the others keep their values.
         ds.Carte.FindBycarte("Config_generale").Adresse = "relue"
+        ds.AppliConfig.FindByAC_Nom("adresse_mail_exp").Delete()
+        ds.AppliConfig.FindByAC_Nom("serveur_smtp").AC_Valeur = "localhost"
         ds.WriteXml("config_F1.xml")
         f = Harness.Demarrer()
         Assert.Equal("relue", f.DS_F1.Carte.FindBycarte("Config_generale").Adresse)
+        Assert.Equal("Votre adresse mail d'expediteur", f.DS_F1.AppliConfig.FindByAC_Nom("adresse_mail_exp").AC_Valeur)
+        Assert.Equal("localhost", f.DS_F1.AppliConfig.FindByAC_Nom("serveur_smtp").AC_Valeur)
+        Assert.Equal("Config_generale", f.ConnexionToolStripMenuItem.DropDownItems("Config_generale").Text)
     End Sub
 
     <Theory>
@@ -62,6 +68,7 @@ Public Class Demarrage
         ' lettres keeps letters and raises digits into letters, up to the length asked.
         Assert.Equal("GFCADA", f.lettres("3F9A07", 10))
         Assert.Equal("GFC", f.lettres("3F9A07", 3))
+        Assert.Equal("10 20 30 ", f.ByteArrayToString({10, 20, 30}))
     End Sub
 
     <Fact>

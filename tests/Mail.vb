@@ -94,6 +94,20 @@ Public Class Mail
         TexteEtDate(form1.GetString("sinfo9", fr), form1.GetString("sinfo8", fr), Corps(smtp.Recu))
     End Sub
 
+    <Fact>
+    Public Sub UnePeriodeVideDonneUneMinuteAussiApresUnRedemarrage()
+        Dim f As Acquisition.Form1 = Harness.Demarrer()
+        Configurer(f, Sub(d As Acquisition.Form4)
+                          d.MailTestEnabledCheckBox.Checked = True
+                          d.MailTestPeriodNumeric.Text = ""
+                          Assert.Equal(60000, f.Timer2.Interval)
+                      End Sub)
+
+        f = Harness.Demarrer()
+        Assert.True(f.Timer2.Enabled)
+        Assert.Equal(60000, f.Timer2.Interval)
+    End Sub
+
     ''' <summary>Opens Outils > Configuration générale as the user does and runs the steps on Form4 from a
     ''' timer of their own, because the harness's timer, busy in Dialogue, must stay free to answer the
     ''' message boxes. Then closes Form4, which saves, and rethrows what the steps threw.</summary>
