@@ -1,5 +1,6 @@
 Partial Public Class MainForm
-    ' InitializeComponent (MainForm.6) and MainForm.9 reach the controls through these accessors.
+    ' InitializeComponent (MainForm.Designer.vb) and MainForm.ConfigAndSimulation.vb reach the
+    ' controls through these accessors.
 
     Private Sub SetLabel1(ByVal v As Label)
         sectionLabel3 = v
