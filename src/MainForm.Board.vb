@@ -89,7 +89,7 @@ Partial Public Class MainForm
 
     Public ReadOnly Property Menu_fenetres() As ToolStripMenuItem
         Get
-            Return Me.fileMenuItem
+            Return Me.windowsMenuItem
         End Get
     End Property
 
@@ -201,14 +201,14 @@ Partial Public Class MainForm
         Me.RelayOutputButtons(6) = Me.relayOutput6Button
         Me.RelayOutputButtons(7) = Me.relayOutput7Button
 
-        Me.T_SL_cons(0) = Me.label90
-        Me.T_SL_cons(1) = Me.label89
-        Me.T_SL_cons(2) = Me.label88
-        Me.T_SL_cons(3) = Me.label87
-        Me.T_SL_cons(4) = Me.label86
-        Me.T_SL_cons(5) = Me.label85
-        Me.T_SL_cons(6) = Me.label84
-        Me.T_SL_cons(7) = Me.label83
+        Me.T_SL_cons(0) = Me.relayOutput0SetpointLabel
+        Me.T_SL_cons(1) = Me.relayOutput1SetpointLabel
+        Me.T_SL_cons(2) = Me.relayOutput2SetpointLabel
+        Me.T_SL_cons(3) = Me.relayOutput3SetpointLabel
+        Me.T_SL_cons(4) = Me.relayOutput4SetpointLabel
+        Me.T_SL_cons(5) = Me.relayOutput5SetpointLabel
+        Me.T_SL_cons(6) = Me.relayOutput6SetpointLabel
+        Me.T_SL_cons(7) = Me.relayOutput7SetpointLabel
 
         Me.T_SL_txt(0) = Me.relayOutput0TextLabel
         Me.T_SL_txt(1) = Me.relayOutput1TextLabel

@@ -747,52 +747,52 @@ Partial Public Class MainForm
         Return label82
     End Function
     Private Sub SetLabelThree(ByVal v As Label)
-        label84 = v
+        relayOutput6SetpointLabel = v
     End Sub
     Private Function GetLabelThree() As Label
-        Return label84
+        Return relayOutput6SetpointLabel
     End Function
     Private Sub SetLabelFour(ByVal v As Label)
-        label83 = v
+        relayOutput7SetpointLabel = v
     End Sub
     Private Function GetLabelFour() As Label
-        Return label83
+        Return relayOutput7SetpointLabel
     End Function
     Private Sub SetLabelFive(ByVal v As Label)
-        label85 = v
+        relayOutput5SetpointLabel = v
     End Sub
     Private Function GetLabelFive() As Label
-        Return label85
+        Return relayOutput5SetpointLabel
     End Function
     Private Sub SetLabelSix(ByVal v As Label)
-        label86 = v
+        relayOutput4SetpointLabel = v
     End Sub
     Private Function GetLabelSix() As Label
-        Return label86
+        Return relayOutput4SetpointLabel
     End Function
     Private Sub SetLabelSeven(ByVal v As Label)
-        label87 = v
+        relayOutput3SetpointLabel = v
     End Sub
     Private Function GetLabelSeven() As Label
-        Return label87
+        Return relayOutput3SetpointLabel
     End Function
     Private Sub SetLabelEight(ByVal v As Label)
-        label88 = v
+        relayOutput2SetpointLabel = v
     End Sub
     Private Function GetLabelEight() As Label
-        Return label88
+        Return relayOutput2SetpointLabel
     End Function
     Private Sub SetLabelNine(ByVal v As Label)
-        label89 = v
+        relayOutput1SetpointLabel = v
     End Sub
     Private Function GetLabelNine() As Label
-        Return label89
+        Return relayOutput1SetpointLabel
     End Function
     Private Sub SetLabelTen(ByVal v As Label)
-        label90 = v
+        relayOutput0SetpointLabel = v
     End Sub
     Private Function GetLabelTen() As Label
-        Return label90
+        Return relayOutput0SetpointLabel
     End Function
     Private Sub SetFileDialog(ByVal v As OpenFileDialog)
         openFileDialog = v
@@ -903,10 +903,10 @@ Partial Public Class MainForm
         Return loadMenuItem
     End Function
     Private Sub SetMenuItemThree(ByVal v As ToolStripMenuItem)
-        fileMenuItem = v
+        windowsMenuItem = v
     End Sub
     Private Function GetMenuItemThree() As ToolStripMenuItem
-        Return fileMenuItem
+        Return windowsMenuItem
     End Function
     Private Sub SetMenuItemFour(ByVal v As ToolStripMenuItem)
         helpMenuItem = v

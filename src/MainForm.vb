@@ -166,14 +166,14 @@ Partial Public Class MainForm
     Friend WithEvents label80 As System.Windows.Forms.Label
     Friend WithEvents label81 As System.Windows.Forms.Label
     Friend WithEvents label82 As System.Windows.Forms.Label
-    Friend WithEvents label84 As System.Windows.Forms.Label
-    Friend WithEvents label83 As System.Windows.Forms.Label
-    Friend WithEvents label85 As System.Windows.Forms.Label
-    Friend WithEvents label86 As System.Windows.Forms.Label
-    Friend WithEvents label87 As System.Windows.Forms.Label
-    Friend WithEvents label88 As System.Windows.Forms.Label
-    Friend WithEvents label89 As System.Windows.Forms.Label
-    Friend WithEvents label90 As System.Windows.Forms.Label
+    Friend WithEvents relayOutput6SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput7SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput5SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput4SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput3SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput2SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput1SetpointLabel As System.Windows.Forms.Label
+    Friend WithEvents relayOutput0SetpointLabel As System.Windows.Forms.Label
     Friend WithEvents openFileDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents relayOutput0Button As System.Windows.Forms.Button
     Friend WithEvents relayOutput1Button As System.Windows.Forms.Button
@@ -186,7 +186,7 @@ Partial Public Class MainForm
     Friend WithEvents menuStrip As System.Windows.Forms.MenuStrip
     Friend WithEvents logMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents configMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents fileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents windowsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents timer3 As System.Windows.Forms.Timer
     Friend WithEvents serverStatusLabel As System.Windows.Forms.Label
     Friend WithEvents testOutput1CheckBox As System.Windows.Forms.CheckBox
