@@ -342,7 +342,7 @@ Partial Public Class MainForm
         Try
             ' The window title comes from LesFenetres, keyed by this form's Name. If no entry
             ' is found, the title stays empty, and code 8 then shows no dialog.
-            message = My.Forms.Form1.LesFenetres.Item(Me.Name.ToString()).Text + (vbNewLine + "  ")
+            message = My.Forms.Form1.LesFenetres.Item(Me.Name).Text + (vbNewLine + "  ")
         Catch ex As Exception
         End Try
 
@@ -404,7 +404,7 @@ Partial Public Class MainForm
     Private Sub LogAnalogEntry(ByVal e As String)
         'ecritue
         Dim ligne As DataRow = Log_Form.Dataset3.Log.NewRow
-        ligne("Voie") = "Voltage_Ratio_Input" + e.ToString
+        ligne("Voie") = "Voltage_Ratio_Input" + e
         ligne("Libelle") = Me.T_EA_txt(e).Text
         Dim date_maintenant As DateTime = DateTime.Now
         ligne("Ladate") = date_maintenant.ToString(MessageBoxTexts(16))
@@ -530,7 +530,7 @@ Partial Public Class MainForm
         Dim ligne As DataRow = Log_Form.Dataset3.Log.NewRow
         ' The channel kind before the number tells analogue, digital input and output rows apart in
         ' the shared log table.
-        ligne("Voie") = "Voltage_Input" + e.ToString
+        ligne("Voie") = "Voltage_Input" + e
         ligne("Libelle") = Me.T_EL_txt(e).Text
         Dim date_maintenant As DateTime = DateTime.Now
         ligne("Ladate") = date_maintenant.ToString(MessageBoxTexts(16))
@@ -555,7 +555,7 @@ Partial Public Class MainForm
     Private Sub LogSwitchEntry(ByVal e As String)
         'ecriture
         Dim ligne As DataRow = Log_Form.Dataset3.Log.NewRow
-        ligne("Voie") = "Digital_Output" + e.ToString
+        ligne("Voie") = "Digital_Output" + e
         ligne("Libelle") = Me.T_SL_txt(e).Text
         Dim date_maintenant As DateTime = DateTime.Now
         ligne("Ladate") = date_maintenant.ToString(MessageBoxTexts(16))
